@@ -1,0 +1,5 @@
+Imports DotNetNuke.Entities.Modules
+
+Public Class SSRSSettingsBase
+	Inherits ModuleSettingsBase
+End Class
