@@ -148,7 +148,7 @@ Partial Public Class FolderPermissions
                 Dim _fixer As New ReportServerURI
 
 
-                Dim rs2005 As New ReportingService2005.ReportingService2005
+                Dim rs2005 As New ReportingService2005.ReportingServiceSoapClient
 
                 rs2005.Url = _fixer.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008").ToString
 
@@ -213,7 +213,7 @@ Partial Public Class FolderPermissions
 
             Dim objItems As ReportingService2005.CatalogItem()
 
-            Dim rs2005 As New ReportingService2005.ReportingService2005
+            Dim rs2005 As New ReportingService2005.ReportingServiceSoapClient
             Dim _fixer As New ReportServerURI
 
 
@@ -463,7 +463,7 @@ Partial Public Class FolderPermissions
 
     Protected Sub PopulateReportGrid(ByVal ServerId As Integer, ByVal ItemPath As String, ByVal EnumType As String)
 
-        Dim rc As New Security.Roles.RoleController
+        Dim rc As New DotNetNuke.Security.Roles.RoleController
 
         Dim arrFolderRoles As New ArrayList
 
@@ -477,7 +477,7 @@ Partial Public Class FolderPermissions
         ' This is a left join, so every portal role gets a row; AllowView is the string "true" or
         ' "false", not a Boolean. A role with two matching records would show twice. Saving writes
         ' at most one record per role.
-        Dim rolesPermissionsMapped = From role As Security.Roles.RoleInfo In arrRoles
+        Dim rolesPermissionsMapped = From role As DotNetNuke.Security.Roles.RoleInfo In arrRoles
                                      Group Join permission As SSRSReportPermission In objPermissions
                                          On role.RoleID Equals permission.RoleId
                                          Into reportPermission = Group

@@ -501,9 +501,9 @@ Partial Class ModuleSettings
             GetFolders()
 
 
-            chkShowTableNavigation.ToolTip = Localization.GetString("chkShowTableNavigation.Help", LocalResourceFile)
-            chkAllowPassUserInfo.ToolTip = Localization.GetString("chkAllowPassUserInfo.Help", LocalResourceFile)
-            chkDisplayReportName.ToolTip = Localization.GetString("chkDisplayReportName.Help", LocalResourceFile)
+            chkShowTableNavigation.ToolTip = DotNetNuke.Services.Localization.Localization.GetString("chkShowTableNavigation.Help", LocalResourceFile)
+            chkAllowPassUserInfo.ToolTip = DotNetNuke.Services.Localization.Localization.GetString("chkAllowPassUserInfo.Help", LocalResourceFile)
+            chkDisplayReportName.ToolTip = DotNetNuke.Services.Localization.Localization.GetString("chkDisplayReportName.Help", LocalResourceFile)
 
             ' Get the report list based on the folder we have just found out
             If cmbFolder.Items.Count > 0 And chkAllowSelection.Checked = False Then
@@ -536,7 +536,7 @@ Partial Class ModuleSettings
                 ' set up the service
 
                 Dim report As New ReportServerURI
-                Dim rs2005service As New ReportingService2005.c
+                Dim rs2005service As New ReportingService2005.ReportingServiceSoapClient
                 rs2005service.Url = (report.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008")).ToString()
 
                 ' With no domain, the two-argument credential is used. A missing domain also
@@ -607,7 +607,7 @@ Partial Class ModuleSettings
 
 
                     ' Get a list of reports based on the folder name
-                    Dim rs2005service As New ReportingService2005.c
+                    Dim rs2005service As New ReportingService2005.ReportingServiceSoapClient
                     Dim report As New ReportServerURI
                     rs2005service.Url = (report.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008")).ToString()
 

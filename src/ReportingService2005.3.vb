@@ -1657,4 +1657,36 @@ Partial Public Class ReportingService2005
         End Property
     End Class
     
+    <System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices"), _
+     System.Xml.Serialization.XmlRootAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices", IsNullable:=false)> _
+    Public Class ServerInfoHeader
+        Inherits System.Web.Services.Protocols.SoapHeader
+    End Class
+
+    <System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")> _
+    Public Class Role
+    End Class
+
+    <System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")> _
+    Public Class Policy
+    End Class
+
+    <System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")> _
+    Public Class ModelItem
+    End Class
+
+    <System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")> _
+    Public Class ModelCatalogItem
+    End Class
+
+    <System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")> _
+    Public Class ModelDrillthroughReport
+    End Class
+
 End Class

@@ -1022,3 +1022,246 @@ Partial Public Class ReportingService2005
     <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>  _
     Public Delegate Sub ListModelItemChildrenCompletedEventHandler(ByVal sender As Object, ByVal e As ListModelItemChildrenCompletedEventArgs)
 End Class
+
+Partial Public Class ReportingService2005
+
+#Region " Delegates and Events "
+
+    ''' <summary>
+    ''' Each delegate is the handler shape for one completion event of the reporting service
+    ''' proxy. The second parameter shows what the handler can read: a dedicated
+    ''' ...CompletedEventArgs class carries the operation's returned data.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListModelPerspectivesCompletedEventHandler(sender As Object, e As ListModelPerspectivesCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListReportHistoryCompletedEventHandler(sender As Object, e As ListReportHistoryCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListRolesCompletedEventHandler(sender As Object, e As ListRolesCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListScheduledReportsCompletedEventHandler(sender As Object, e As ListScheduledReportsCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListSchedulesCompletedEventHandler(sender As Object, e As ListSchedulesCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListSecureMethodsCompletedEventHandler(sender As Object, e As ListSecureMethodsCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListSubscriptionsCompletedEventHandler(sender As Object, e As ListSubscriptionsCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListSubscriptionsUsingDataSourceCompletedEventHandler(sender As Object, e As ListSubscriptionsUsingDataSourceCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ListTasksCompletedEventHandler(sender As Object, e As ListTasksCompletedEventArgs)
+
+    ''' <summary>
+    ''' Handlers typed with plain AsyncCompletedEventArgs receive only Error, Cancelled and
+    ''' UserState, because the matching operation returns nothing. Check Error before treating
+    ''' the call as successful.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub LogoffCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub LogonUserCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub MoveItemCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub PauseScheduleCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub PrepareQueryCompletedEventHandler(sender As Object, e As PrepareQueryCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub RegenerateModelCompletedEventHandler(sender As Object, e As RegenerateModelCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub RemoveAllModelItemPoliciesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ResumeScheduleCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetCacheOptionsCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetDataDrivenSubscriptionPropertiesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetDataSourceContentsCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetExecutionOptionsCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetItemDataSourcesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    ''' <summary>
+    ''' SetModelDefinition and SetReportDefinition are the only Set operations here with their
+    ''' own argument classes, so their handlers receive data back. Every other Set handler gets
+    ''' plain AsyncCompletedEventArgs.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetModelDefinitionCompletedEventHandler(sender As Object, e As SetModelDefinitionCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetModelDrillthroughReportsCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetModelItemPoliciesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetPoliciesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetPropertiesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetReportDefinitionCompletedEventHandler(sender As Object, e As SetReportDefinitionCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetReportHistoryLimitCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetReportHistoryOptionsCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetReportLinkCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetReportParametersCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetResourceContentsCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetRolePropertiesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetSchedulePropertiesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetSubscriptionPropertiesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetSystemPoliciesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub SetSystemPropertiesCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub UpdateReportExecutionSnapshotCompletedEventHandler(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312")>
+    Public Delegate Sub ValidateExtensionSettingsCompletedEventHandler(sender As Object, e As ValidateExtensionSettingsCompletedEventArgs)
+#End Region
+
+#Region " Enumerations "
+
+    ''' <summary>
+    ''' XmlSerializer writes and reads these enums under the schema namespace in
+    ''' XmlTypeAttribute, using each member's name as the text. Renaming a member changes what
+    ''' is sent and which incoming text parses. Text from the server that matches no member
+    ''' makes deserialization fail.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312"), System.SerializableAttribute(), System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")>
+    Public Enum ModelItemTypeEnum
+        Model
+
+        EntityFolder
+
+        FieldFolder
+
+        Entity
+
+        Attribute
+
+        Role
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312"), System.SerializableAttribute(), System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")>
+    Public Enum ParameterStateEnum
+        HasValidValue
+
+        MissingValidValue
+
+        HasOutstandingDependencies
+
+        DynamicValuesUnavailable
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312"), System.SerializableAttribute(), System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")>
+    Public Enum ParameterTypeEnum
+        ''' <summary>
+        ''' The square brackets only escape names that are Visual Basic keywords; the member is
+        ''' still called Boolean, and that is the text serialized.
+        ''' </summary>
+        [Boolean]
+
+        DateTime
+
+        [Integer]
+
+        Float
+
+        [String]
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312"), System.SerializableAttribute(), System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")>
+    Public Enum ScheduleStateEnum
+        Ready
+
+        Running
+
+        Paused
+
+        Expired
+
+        Failing
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312"), System.SerializableAttribute(), System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")>
+    Public Enum SecurityScopeEnum
+        System
+
+        Catalog
+
+        Model
+
+        All
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312"), System.SerializableAttribute(), System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")>
+    Public Enum SensitivityEnum
+        ''' <summary>
+        ''' True and False are enum members, not Boolean values. With default numbering True is
+        ''' 0, False is 1 and Auto is 2, so a conversion to Boolean would read True as False.
+        ''' Compare against the named member instead.
+        ''' </summary>
+        [True]
+        [False]
+        Auto
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "2.0.50727.312"), System.SerializableAttribute(), System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices")>
+    Public Enum WeekNumberEnum
+        FirstWeek
+
+        SecondWeek
+
+        ThirdWeek
+
+        FourthWeek
+
+        LastWeek
+    End Enum
+#End Region
+
+End Class

@@ -262,6 +262,15 @@ Partial Public Class ReportingService2005
         ''' </summary>
         Public Event DeleteItemCompleted As DeleteItemCompletedEventHandler
 
+        ''' <summary>
+        ''' The items under Item, and under its sub-folders too when Recursive is True.
+        ''' </summary>
+        <SoapDocumentMethod("{ns}/ListChildren", RequestNamespace:="{ns}", ResponseNamespace:="{ns}", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)> _
+        Public Function ListChildren(ByVal Item As String, ByVal Recursive As Boolean) As <XmlArray("CatalogItems")> CatalogItem()
+            Dim results() As Object = Me.Invoke("ListChildren", New Object() {Item, Recursive})
+            Return CType(results(0), CatalogItem())
+        End Function
+
     End Class
 
 End Class

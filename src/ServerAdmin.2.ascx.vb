@@ -105,7 +105,7 @@ Partial Public Class ServerAdmin
                     lblMessage.Visible = True
                     lblMessage.ForeColor = Drawing.Color.Green
                 ElseIf rsInfo.ServerVersion = "RS2005" Or rsInfo.ServerVersion = "RSAZURE" Then
-                    lblMessage.Text = Localization.GetString("DeprecatedRS2005Version", LocalResourceFile) 'We no longer support RS2005.  Support for this RS version has been deprecated.
+                    lblMessage.Text = DotNetNuke.Services.Localization.Localization.GetString("DeprecatedRS2005Version", LocalResourceFile) 'We no longer support RS2005.  Support for this RS version has been deprecated.
                     lblMessage.Visible = True
                     lblMessage.ForeColor = Drawing.Color.Red
                 End If
@@ -130,7 +130,7 @@ Partial Public Class ServerAdmin
     ''' </summary>
     Protected Sub Test2008(rsInfo As SSRSInfo)
         Dim rsURI As New ReportServerURI
-        Dim rs2008 As New ReportingService2005.ReportingService2005
+        Dim rs2008 As New ReportingService2005.ReportingServiceSoapClient
 
         ' The RS2008 service endpoint is used for every version routed here.
         rs2008.Url = rsURI.GetReportService(New Uri(rsInfo.ServerURL), "RS2008").ToString()

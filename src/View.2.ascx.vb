@@ -60,6 +60,7 @@ Partial Public Class View
        Private Trial As Boolean
        Private ActivatedExpired As Boolean
        Private OfferTrial As Boolean
+       Private TrialExpired As Boolean
        Private objTab As TabInfo
        Private ctlTab As New TabController
        Private ver As Version
@@ -73,8 +74,8 @@ Partial Public Class View
            ModulePath.Value = ControlPath
 
            Try
-               Page.Culture = Localization.GetString("Culture", LocalResourceFile)
-               DateFormat.Value = Localization.GetString("DateFormat", LocalResourceFile)
+               Page.Culture = DotNetNuke.Services.Localization.Localization.GetString("Culture", LocalResourceFile)
+               DateFormat.Value = DotNetNuke.Services.Localization.Localization.GetString("DateFormat", LocalResourceFile)
            Catch ex As Exception
            End Try
 
@@ -410,9 +411,9 @@ Partial Public Class View
                                End If
 
                            ElseIf strVersion = "RS2005" Or strVersion = "RSAZURE" Then
-                               DisplayMessage(Localization.GetString("DeprecatedRS2005Version", LocalResourceFile))
+                               DisplayMessage(DotNetNuke.Services.Localization.Localization.GetString("DeprecatedRS2005Version", LocalResourceFile))
                            Else
-                               DisplayMessage(Localization.GetString("IncorrectConfig", LocalResourceFile))
+                               DisplayMessage(DotNetNuke.Services.Localization.Localization.GetString("IncorrectConfig", LocalResourceFile))
                            End If
 
                            lnkUp.ImageUrl = TemplateSourceDirectory & "/images/up.gif"
@@ -438,7 +439,7 @@ Partial Public Class View
 
                        Else
 
-                           DisplayMessage(Localization.GetString("NeedConfig", LocalResourceFile))
+                           DisplayMessage(DotNetNuke.Services.Localization.Localization.GetString("NeedConfig", LocalResourceFile))
                        End If
                    Else
                        objTab = DirectCast(Session("objTab"), TabInfo)
@@ -616,6 +617,11 @@ Partial Public Class View
 #End Region
 
 #Region " Private Methods "
+
+       ''' <summary>The portal whose site settings hold the install and licence dates: the lowest portal id, as SSRSInfo.Password reads it.</summary>
+       Private Function GetHostPortal() As Integer
+           Return New DotNetNuke.Entities.Portals.PortalController().GetPortals().Cast(Of DotNetNuke.Abstractions.Portals.IPortalInfo)().Min(Function(p) p.PortalId)
+       End Function
 
        Private Sub RecordInstall()
            Dim objModule As New ModuleInfo
@@ -809,7 +815,7 @@ Partial Public Class View
                    If blnAllowSelection Then
                        Dim _navigationManager As DotNetNuke.Abstractions.INavigationManager = DependencyProvider.GetRequiredService(Of DotNetNuke.Abstractions.INavigationManager)()
                        lnkNavigation.NavigateUrl = _navigationManager.NavigateURL(TabId, String.Empty)
-                       lnkNavigation.Text = Localization.GetString("Navigation", LocalResourceFile)
+                       lnkNavigation.Text = DotNetNuke.Services.Localization.Localization.GetString("Navigation", LocalResourceFile)
                        lblReportName.Visible = blnDisplayReportName
                        GetReports()
                    End If
@@ -827,7 +833,7 @@ Partial Public Class View
                        lnkNavigation.Visible = True
                        Dim _navigationManager As DotNetNuke.Abstractions.INavigationManager = DependencyProvider.GetRequiredService(Of DotNetNuke.Abstractions.INavigationManager)()
                        lnkNavigation.NavigateUrl = _navigationManager.NavigateURL(TabId, String.Empty)
-                       lnkNavigation.Text = Localization.GetString("Navigation", LocalResourceFile)
+                       lnkNavigation.Text = DotNetNuke.Services.Localization.Localization.GetString("Navigation", LocalResourceFile)
                    Else
                        lnkNavigation.Visible = False
                    End If
@@ -845,7 +851,7 @@ Partial Public Class View
                If blnAllowSelection Then
                    Dim _navigationManager As DotNetNuke.Abstractions.INavigationManager = DependencyProvider.GetRequiredService(Of DotNetNuke.Abstractions.INavigationManager)()
                    lnkNavigation.NavigateUrl = _navigationManager.NavigateURL(TabId, String.Empty)
-                   lnkNavigation.Text = Localization.GetString("Navigation", LocalResourceFile)
+                   lnkNavigation.Text = DotNetNuke.Services.Localization.Localization.GetString("Navigation", LocalResourceFile)
                    lblReportName.Visible = blnDisplayReportName
                    GetReports()
                    ReportViewer1.Visible = False
@@ -1208,7 +1214,7 @@ Partial Public Class View
            Next
            chooseItem = New ReportingService2005.CatalogItem
            chooseItem.Path = "Choose Report..."
-           chooseItem.Name = Localization.GetString("SelectReport", LocalResourceFile)
+           chooseItem.Name = DotNetNuke.Services.Localization.Localization.GetString("SelectReport", LocalResourceFile)
            reportItems.Insert(0, chooseItem)
            cmbReport.DataSource = reportItems
            cmbReport.DataValueField = "Path"
@@ -1238,7 +1244,7 @@ Partial Public Class View
        End Function
 
        Private Sub GetReports()
-           Dim rs As New ReportingService2005.ReportingService
+           Dim rs As New ReportingService2005.ReportingServiceSoapClient
            Dim serverUri As New ReportServerURI
            Dim strItemPath As String = strFolder
            rs.Url = serverUri.GetReportService(New Uri(strReportService), "RS2008").ToString
@@ -1373,11 +1379,11 @@ Partial Public Class View
            Get
                Dim Actions As New ModuleActionCollection
 
-               Actions.Add(GetNextActionID, Localization.GetString("ModuleSettings", Me.LocalResourceFile), ModuleActionType.EditContent, "", "", EditUrl("ModuleSettings"), False, SecurityAccessLevel.Edit, True, False)
+               Actions.Add(GetNextActionID, DotNetNuke.Services.Localization.Localization.GetString("ModuleSettings", Me.LocalResourceFile), ModuleActionType.EditContent, "", "", EditUrl("ModuleSettings"), False, SecurityAccessLevel.Edit, True, False)
 
-               Actions.Add(GetNextActionID, Localization.GetString("ServerAdmin", Me.LocalResourceFile), ModuleActionType.EditContent, "", "", EditUrl("Servers"), False, SecurityAccessLevel.Edit, True, False)
+               Actions.Add(GetNextActionID, DotNetNuke.Services.Localization.Localization.GetString("ServerAdmin", Me.LocalResourceFile), ModuleActionType.EditContent, "", "", EditUrl("Servers"), False, SecurityAccessLevel.Edit, True, False)
 
-               Actions.Add(GetNextActionID, Localization.GetString("FolderPermissions", Me.LocalResourceFile), ModuleActionType.EditContent, "", "", EditUrl("FolderPermissions"), False, SecurityAccessLevel.Edit, True, False)
+               Actions.Add(GetNextActionID, DotNetNuke.Services.Localization.Localization.GetString("FolderPermissions", Me.LocalResourceFile), ModuleActionType.EditContent, "", "", EditUrl("FolderPermissions"), False, SecurityAccessLevel.Edit, True, False)
 
                Return Actions
            End Get

@@ -1,3 +1,41 @@
 Partial Public Class View
+    Protected WithEvents LicensePanel As Panel
+    Protected WithEvents LicensePanelActivateTrial As Panel
+    Protected WithEvents Label4 As Label
+    Protected WithEvents txtTrialEmailAddress As TextBox
+    Protected WithEvents cmdActivateTrial As Button
+    Protected WithEvents lblActivationStatusTrial As Label
+    Protected WithEvents LicensePanelActivate As Panel
+    Protected WithEvents Label3 As Label
+    Protected WithEvents txtActivationKey As TextBox
+    Protected WithEvents cmdActivate As Button
+    Protected WithEvents lblMessage As Label
+    Protected WithEvents lblReportName As Label
+    Protected WithEvents cmbReport As DropDownList
+    Protected WithEvents tblNavigation As Table
+    Protected WithEvents lnkUp As HyperLink
+    Protected WithEvents lblItemPath As Label
+    Protected WithEvents lnkNavigation As HyperLink
+    Protected WithEvents tblReports As Table
+    Protected WithEvents thrHeader As TableHeaderRow
+    Protected WithEvents thdIcon As TableHeaderCell
+    Protected WithEvents thdItem As TableHeaderCell
+    Protected WithEvents thdDescription As TableHeaderCell
+    Protected WithEvents updPanelReportViewer As UpdatePanel
+    Protected WithEvents ReportViewer1 As ReportViewer
+    Protected WithEvents lblActivationStatus As Label
+    Protected WithEvents pnlLicenseQuicklinks As Panel
+    Protected WithEvents lnkForceActivation As LinkButton
+    Protected WithEvents lnkPurchaseModule As HyperLink
+    Protected WithEvents pnlModuleConfig As Panel
+    Protected WithEvents lnkModuleSettings As LinkButton
+    Protected WithEvents lnkServerAdministration As LinkButton
+    Protected WithEvents lnkReportPermissions As LinkButton
+    Protected WithEvents ModulePath As HiddenField
+    Protected WithEvents DatePickers As HiddenField
+    Protected WithEvents DateFormat As HiddenField
+    Protected WithEvents SizeToReportContent As HiddenField
+    Protected WithEvents Height As HiddenField
+    Protected WithEvents PageTitle As HiddenField
 
 End Class

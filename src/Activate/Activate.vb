@@ -16,14 +16,12 @@ Namespace Activate
 Public Class Activate1
     Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
 
-    Private ActivateLicenseOperationCompleted As System.Threading.SendOrPostCallback
 
     Public Sub New()
         MyBase.New()
         Me.Url = StringTable.Text0()
     End Sub
 
-    Public Event ActivateLicenseCompleted As ActivateLicenseCompletedEventHandler
 
     <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/ActivateLicense", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)> _
     Public Function ActivateLicense(ByVal AppName As String, ByVal AppVersion As String, ByVal User As String, ByVal Computer As String, ByVal Key As String) As ActivationKey
@@ -71,12 +69,6 @@ End Class
  XmlTypeAttribute([Namespace]:="http://tempuri.org/")> _
 Public Class ActivationKey
 
-    Private keyField As String
-    Private resultField As Boolean
-    Private resultTextField As String
-    Private appNameField As String
-    Private appVersionField As String
-    Private expirationDateField As Date
 
     Public Property Key() As String
         Get
@@ -139,7 +131,6 @@ End Class
 Public Class ActivateLicenseCompletedEventArgs
     Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-    Private results() As Object
 
     Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
         MyBase.New(exception, cancelled, userState)

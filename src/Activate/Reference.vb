@@ -16,6 +16,8 @@ Namespace Activate
      System.Web.Services.WebServiceBindingAttribute(Name:="Activate1Soap", [Namespace]:="http://tempuri.org/")>  _
     Partial Public Class Activate1
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+        Private ActivateLicenseOperationCompleted As System.Threading.SendOrPostCallback
+        Public Event ActivateLicenseCompleted As ActivateLicenseCompletedEventHandler
         
         Public Sub New()
             MyBase.New
@@ -66,6 +68,12 @@ Namespace Activate
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://tempuri.org/")>  _
     Partial Public Class ActivationKey
+        Private keyField As String
+        Private resultField As Boolean
+        Private resultTextField As String
+        Private appNameField As String
+        Private appVersionField As String
+        Private expirationDateField As Date
         
         Public Property Key() As String
             Get
@@ -127,6 +135,7 @@ Namespace Activate
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
     Partial Public Class ActivateLicenseCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
+        Private results() As Object
         
         Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
