@@ -265,7 +265,7 @@ Partial Public Class ReportingService2005
         ''' <summary>
         ''' The items under Item, and under its sub-folders too when Recursive is True.
         ''' </summary>
-        <SoapDocumentMethod("{ns}/ListChildren", RequestNamespace:="{ns}", ResponseNamespace:="{ns}", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)> _
+        <SoapDocumentMethod("http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices/ListChildren", RequestNamespace:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices", ResponseNamespace:="http://schemas.microsoft.com/sqlserver/2005/06/30/reporting/reportingservices", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)> _
         Public Function ListChildren(ByVal Item As String, ByVal Recursive As Boolean) As <XmlArray("CatalogItems")> CatalogItem()
             Dim results() As Object = Me.Invoke("ListChildren", New Object() {Item, Recursive})
             Return CType(results(0), CatalogItem())

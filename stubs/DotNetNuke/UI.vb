@@ -89,7 +89,7 @@ Namespace DotNetNuke.Entities.Modules
         End Property
 
         Public Function EditUrl(controlKey As String) As String
-            Return DotNetNuke.Common.Globals.DependencyProvider.GetService(GetType(DotNetNuke.Abstractions.INavigationManager)).NavigateURL(TabId, controlKey, "mid=" & ModuleId)
+            Return CType(DependencyProvider.GetService(GetType(DotNetNuke.Abstractions.INavigationManager)), DotNetNuke.Abstractions.INavigationManager).NavigateURL(TabId, controlKey, "mid=" & ModuleId)
         End Function
 
         Public Function GetNextActionID() As Integer
