@@ -331,6 +331,19 @@ Namespace DotNetNuke.Security.Roles
             End SyncLock
         End Sub
 
+        ''' <summary>Gives the user the role: its name in UserInfo.Roles, and a row in the portal database's UserRoles table.</summary>
+        Public Sub AddUserRole(user As DotNetNuke.Entities.Users.UserInfo, role As RoleInfo)
+            user.Roles = user.Roles.Concat({role.RoleName}).ToArray()
+            Dim config As DotNetNuke.Framework.Providers.ProviderConfiguration = DotNetNuke.Framework.Providers.ProviderConfiguration.GetProviderConfiguration("data")
+            Dim qualifier As String = CType(config.Providers(config.DefaultProvider), DotNetNuke.Framework.Providers.Provider).Attributes("objectQualifier")
+            Using connection As New MySqlConnector.MySqlConnection(DotNetNuke.Common.Utilities.Config.GetConnectionString()), command As New MySqlConnector.MySqlCommand("INSERT INTO " & If(qualifier <> "" AndAlso Not qualifier.EndsWith("_"), qualifier & "_", qualifier) & "UserRoles (UserID, RoleID) VALUES (@user, @role)", connection)
+                command.Parameters.AddWithValue("@user", user.UserID)
+                command.Parameters.AddWithValue("@role", role.RoleID)
+                connection.Open()
+                command.ExecuteNonQuery()
+            End Using
+        End Sub
+
         Public Function GetRoles(portalId As Integer, predicate As Func(Of RoleInfo, Boolean)) As IList(Of RoleInfo)
             SyncLock _roles
                 Return _roles.Where(Function(r) r.PortalID = portalId AndAlso predicate(r)).ToList()
