@@ -562,6 +562,8 @@ Partial Public Class View
                Try
                    Dim trialService As New MELVANIA.Modules.SSRS.Trial.RequestTrialLicense1
                    Dim activateService As New MELVANIA.Modules.SSRS.Activate.Activate1
+                   trialService.Url = If(System.Configuration.ConfigurationManager.AppSettings("RequestTrialLicense1"), trialService.Url)
+                   activateService.Url = If(System.Configuration.ConfigurationManager.AppSettings("Activate1"), activateService.Url)
                    Dim trialResult As New MELVANIA.Modules.SSRS.Trial.ActivationKey
                    trialResult = trialService.GenerateLicense(RSCommon.AppName, RSCommon.AppVersion, DotNetNuke.Entities.Users.UserController.Instance.GetCurrentUserInfo().Email, txtTrialEmailAddress.Text)
                    If trialResult.Result Then
@@ -597,6 +599,7 @@ Partial Public Class View
                        objModule = objModules.GetModuleByDefinition(hostPortalId, "User Accounts")
                    End If
                    Dim activateService As New MELVANIA.Modules.SSRS.Activate.Activate1
+                   activateService.Url = If(System.Configuration.ConfigurationManager.AppSettings("Activate1"), activateService.Url)
                    Dim activationResult As New MELVANIA.Modules.SSRS.Activate.ActivationKey
                    activationResult = activateService.ActivateLicense(RSCommon.AppName, RSCommon.AppVersion, DotNetNuke.Entities.Users.UserController.Instance.GetCurrentUserInfo().Email, Globals.HostPath, txtActivationKey.Text)
                    If activationResult.Result Then

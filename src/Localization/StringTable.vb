@@ -85,8 +85,9 @@ Namespace Global.Localization
         Public Shared Function Text38() As String
             Return "Text38"
         End Function
+        ''' <summary>The report service proxy's default Url: its name as an absolute URI, which a proxy accepts.</summary>
         Public Shared Function Text242() As String
-            Return "Text242"
+            Return "urn:Text242"
         End Function
         Public Shared Function Text346() As String
             Return "Text346"

@@ -1,0 +1,1 @@
+<%@ WebService Class="LicenseServerStandIn.Activate1, LicenseServer" %>

@@ -1,0 +1,1 @@
+<%@ WebService Class="LicenseServerStandIn.RequestTrialLicense1, LicenseServer" %>

@@ -1,0 +1,1 @@
+<%@ WebService Class="ReportServerStandIn.ReportService2005, ReportServer" %>
