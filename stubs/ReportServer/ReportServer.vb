@@ -95,8 +95,9 @@ Namespace ReportServerStandIn
 
         Private Sub UrlAccess(context As HttpContext)
             Dim query As String = context.Request.Url.Query.Substring(1)
-            Dim path As String = HttpUtility.UrlDecode(query.Split("&"c)(0))
-            Dim values As Collections.Specialized.NameValueCollection = HttpUtility.ParseQueryString(query.Substring(query.Split("&"c)(0).Length))
+            Dim rawPath As String = query.Split("&"c)(0)
+            Dim path As String = HttpUtility.UrlDecode(rawPath)
+            Dim values As Collections.Specialized.NameValueCollection = HttpUtility.ParseQueryString(query.Substring(rawPath.Length))
             Dim report As XmlElement = Catalog.Find(Catalog.Load(), path)
             If report Is Nothing OrElse (report.Name <> "Report" AndAlso report.Name <> "LinkedReport") Then
                 context.Response.StatusCode = 404
