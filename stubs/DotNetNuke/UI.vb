@@ -147,9 +147,9 @@ Namespace DotNetNuke.Services.Exceptions
     End Class
 
     Public Class Exceptions
-        ''' <summary>The portal's event log: here the trace output.</summary>
+        ''' <summary>The portal's event log: here the host's error output.</summary>
         Public Shared Sub LogException(exc As Exception)
-            Trace.TraceError(exc.ToString())
+            Console.Error.WriteLine(exc.ToString())
         End Sub
 
         ''' <summary>Logs the error and shows its message in place of the module.</summary>

@@ -115,12 +115,34 @@ Public Class WorkerRequest
         _request = request
     End Sub
 
+    ' SimpleWorkerRequest takes what follows a page's first "/" as path info; pages in sub-folders are served whole.
+    Public Overrides Function GetUriPath() As String
+        Return HttpRuntime.AppDomainAppVirtualPath.TrimEnd("/"c) & "/" & _request.Page
+    End Function
+
+    Public Overrides Function GetFilePath() As String
+        Return GetUriPath()
+    End Function
+
+    Public Overrides Function GetPathInfo() As String
+        Return ""
+    End Function
+
+    Public Overrides Function GetFilePathTranslated() As String
+        Return Path.Combine(HttpRuntime.AppDomainAppPath, _request.Page.Replace("/"c, Path.DirectorySeparatorChar))
+    End Function
+
     Public Overrides Function GetHttpVerbName() As String
         Return _request.Verb
     End Function
 
     Public Overrides Function GetRemoteAddress() As String
         Return _request.RemoteAddress
+    End Function
+
+    ' The host name the browser asked for, as Request.Url shows it.
+    Public Overrides Function GetServerName() As String
+        Return New Uri("http://" & _request.Headers("Host")).Host
     End Function
 
     Public Overrides Function GetLocalPort() As Integer
