@@ -5,6 +5,7 @@ Imports System.Text.RegularExpressions
 Public Class PortalBrowser
     Public Const Portal As String = "http://localhost:8080/Default.aspx"
     Public Const ServerURL As String = "http://127.0.0.1:8080/ReportServer"
+    Public Const OrdersLink As String = Portal & "?tabid=1&ItemPath=%2FSales%2FOrders&EnumType=Report"
     Private ReadOnly _cookies As New CookieContainer()
     Public Html, Url As String
     Public Headers As WebHeaderCollection

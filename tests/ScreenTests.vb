@@ -1,22 +1,29 @@
 Imports System.Text.RegularExpressions
+Imports DotNetNuke.Entities.Modules
 Imports NUnit.Framework
 
 ''' <summary>The module's screens in the started example portal (example/start), against the report server stand-in and MariaDB.</summary>
 <TestFixture>
 Public Class ViewTests
     <Test>
-    Public Sub TheConfiguredFolderListsItsReportsButNotTheHiddenOne()
+    Public Sub TheConfiguredFolderListsItsItemsButNotTheHiddenOneAndItsFolderLinksGoDownAndBack()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
         browser.Get(PortalBrowser.Portal)
-        Dim reports As String() = Regex.Matches(browser.Html, "<option value=""(/Sales/[^""]*)""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
-        CollectionAssert.AreEquivalent({"/Sales/Orders", "/Sales/Customers", "/Sales/Northern Orders"}, reports)
+        CollectionAssert.AreEquivalent({"/Sales/Archive Folder", "/Sales/Customers Report", "/Sales/Northern Orders Report", "/Sales/Orders Report"}, Links(browser.Html))
+        browser.Get(PortalBrowser.Portal & "?tabid=1&ItemPath=%2FSales%2FArchive&EnumType=Folder")
+        CollectionAssert.AreEquivalent({"/Sales/Archive/Orders 2020 Report"}, Links(browser.Html))
+        browser.Get(New Uri(New Uri(PortalBrowser.Portal), Net.WebUtility.HtmlDecode(Regex.Match(browser.Html, "id=""ModuleControl_lnkUp"" href=""([^""]*)""").Groups(1).Value)).ToString())
+        StringAssert.Contains("Customers</a>", browser.Html)
     End Sub
+
+    Private Shared Function Links(html As String) As String()
+        Return Regex.Matches(html, "ItemPath=([^&']*)&EnumType=(\w+)'>").Cast(Of Match)().Select(Function(m) Uri.UnescapeDataString(m.Groups(1).Value) & " " & m.Groups(2).Value).ToArray()
+    End Function
 
     <Test>
     Public Sub ChoosingAReportShowsItInTheViewer()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
-        browser.Get(PortalBrowser.Portal)
-        browser.Post("ModuleControl$cmbReport", "ModuleControl$cmbReport", "/Sales/Orders")
+        browser.Get(PortalBrowser.OrdersLink)
         StringAssert.Contains("<h3>Orders</h3>", browser.Html)
         StringAssert.Contains("<td>Coffee</td>", browser.Html)
     End Sub
@@ -58,5 +65,82 @@ Public Class ServerAdminTests
         StringAssert.Contains("Connection to report server is OK.", browser.Html)
         browser.Post(row & "cmdTest", row & "txtPassword", "wrong")
         StringAssert.Contains("There was an error", browser.Html)
+    End Sub
+End Class
+
+<TestFixture>
+Public Class ModuleSettingsTests
+    <Test>
+    Public Sub AStoredParameterIsPassedToTheReportAndDeletedAgain()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+        Dim footer As String = Regex.Matches(browser.Html, "ModuleControl\$dgParms\$ctl\d+\$(?=cmdAddParm)").Cast(Of Match)().Last().Value
+        browser.Post(footer & "cmdAddParm", footer & "txtParmName", "Region", footer & "txtParmValue", "North")
+        Try
+            StringAssert.Contains(">North</span>", browser.Html)
+            browser.Post("ModuleControl$cmdUpdate")
+            browser.Get(PortalBrowser.OrdersLink)
+            StringAssert.Contains("<td>North</td>", browser.Html)
+            StringAssert.DoesNotContain("<td>South</td>", browser.Html)
+        Finally
+            browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+            For attempt As Integer = 1 To 10
+                Dim row As Match = Regex.Match(browser.Html, "ModuleControl\$dgParms\$ctl\d+\$cmdDelete")
+                If Not row.Success Then Exit For
+                browser.Post(row.Value)
+            Next
+        End Try
+        StringAssert.DoesNotContain(">North</span>", browser.Html)
+    End Sub
+End Class
+
+<TestFixture>
+Public Class FolderPermissionsTests
+    <Test>
+    Public Sub AReportSavedForAnotherRoleLeavesViewAndTheFolderPermissionsDeleteRestoresIt()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        browser.Get(PortalBrowser.Portal & "?ctl=FolderPermissions")
+        browser.Post("ModuleControl$cmbFolder", "ModuleControl$cmbFolder", "/Sales")
+        Dim edit As String = Regex.Match(browser.Html, "<td>Customers</td><td>.*?</td><td align=""center""><input type=""image"" name=""([^""]*)""").Groups(1).Value
+        browser.Post("", edit & ".x", "1", edit & ".y", "1")
+        Dim managers As String = Regex.Match(browser.Html, ">Managers</span></td>\s*<td><input [^>]*name=""([^""]*)""").Groups(1).Value
+        Dim view As New PortalBrowser()
+        Try
+            browser.Post("ModuleControl$lnkSave", managers, "on")
+            StringAssert.Contains("<td>Customers</td><td><div align='center'><img", browser.Html)
+            view.Get(PortalBrowser.Portal)
+            StringAssert.DoesNotContain("Customers</a>", view.Html)
+        Finally
+            browser.Post("ModuleControl$btnDeleteFolderPermissions")
+        End Try
+        view.Get(PortalBrowser.Portal)
+        StringAssert.Contains("Customers</a>", view.Html)
+    End Sub
+End Class
+
+<TestFixture>
+Public Class FeatureControllerTests
+    <Test>
+    Public Sub AnExportedModuleImportsIntoAnotherWithItsSettingsAndParameters()
+        PortalSetup.EnsurePortal()
+        Dim modules As New ModuleController()
+        modules.AddModule(New ModuleInfo With {.ModuleID = 11, .TabID = 5, .PortalID = 0, .FriendlyName = "Reports"})
+        modules.AddModule(New ModuleInfo With {.ModuleID = 12, .TabID = 5, .PortalID = 0, .FriendlyName = "Reports"})
+        modules.UpdateModuleSetting(11, "folder", "/Finance")
+        modules.UpdateModuleSetting(11, "allowselection", "True")
+        Dim ssrs As New SSRSController()
+        For Each old As SSRSParameter In ssrs.GetParametersList(11).Cast(Of SSRSParameter)().Concat(ssrs.GetParametersList(12).Cast(Of SSRSParameter)())
+            ssrs.DeleteParameters(old.ParmId)
+        Next
+        ssrs.InsertParameters(New SSRSParameter With {.PortalId = 0, .ModuleId = 11, .ParmName = "Year", .ParmValue = "2024"})
+
+        Dim content As String = New Components.FeatureController With {.ModuleConfiguration = modules.GetModule(11, 5)}.ExportModule(11)
+        Call New Components.FeatureController With {.ModuleConfiguration = modules.GetModule(12, 5)}.ImportModule(12, content, RSCommon.AppVersion, 1)
+
+        Dim imported As Hashtable = modules.GetModule(12, 5).ModuleSettings
+        Assert.AreEqual("/Finance", imported("folder"))
+        Assert.AreEqual("True", imported("allowselection"))
+        Dim parameter As SSRSParameter = ssrs.GetParametersList(12).Cast(Of SSRSParameter)().Single()
+        Assert.AreEqual("Year=2024", parameter.ParmName & "=" & parameter.ParmValue)
     End Sub
 End Class
