@@ -29,6 +29,23 @@ Public Class ViewTests
     End Sub
 
     <Test>
+    Public Sub WithAutoExportSetAReportIsSentAsAFileUnderItsTokenizedName()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+        browser.Post("ModuleControl$chkAutoExport", "ModuleControl$chkAutoExport", "on")
+        browser.Post("ModuleControl$cmdUpdate", "ModuleControl$cmbExportFormat", "EXCEL", "ModuleControl$txtExportFileName", "[User:Username] [ReportName]")
+        Try
+            browser.Get(PortalBrowser.OrdersLink)
+            Assert.AreEqual("filename=admin Orders.xls", browser.Headers("Content-disposition"))
+            StringAssert.StartsWith("Region,Product,Amount", browser.Html)
+        Finally
+            browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+            browser.Post("ModuleControl$chkAutoExport", "ModuleControl$chkAutoExport", Nothing)
+            browser.Post("ModuleControl$cmdUpdate", "ModuleControl$txtExportFileName", "[ReportName]")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub TheAdminLinksOpenTheirControls()
         Dim browser As New PortalBrowser()
         browser.Get(PortalBrowser.Portal)
@@ -142,5 +159,27 @@ Public Class FeatureControllerTests
         Assert.AreEqual("True", imported("allowselection"))
         Dim parameter As SSRSParameter = ssrs.GetParametersList(12).Cast(Of SSRSParameter)().Single()
         Assert.AreEqual("Year=2024", parameter.ParmName & "=" & parameter.ParmValue)
+    End Sub
+End Class
+
+<TestFixture>
+Public Class ReportPopperTests
+    <Test>
+    Public Sub AReportChosenInViewWithNewWindowSetOpensInThePopper()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+        browser.Post("ModuleControl$chkNewWindow", "ModuleControl$chkNewWindow", "on")
+        browser.Post("ModuleControl$cmdUpdate")
+        Try
+            browser.Get(PortalBrowser.OrdersLink)
+            StringAssert.Contains("window.open('/DesktopModules/SSRS/ReportPopper.aspx'", browser.Html)
+            StringAssert.DoesNotContain("<h3>Orders</h3>", browser.Html)
+            browser.Get(New Uri(New Uri(PortalBrowser.Portal), "/DesktopModules/SSRS/ReportPopper.aspx").ToString())
+            StringAssert.Contains("<h3>Orders</h3>", browser.Html)
+        Finally
+            browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+            browser.Post("ModuleControl$chkNewWindow", "ModuleControl$chkNewWindow", Nothing)
+            browser.Post("ModuleControl$cmdUpdate")
+        End Try
     End Sub
 End Class
