@@ -1,5 +1,5 @@
 ' The example portal's one page. As the portal does, it sets up the portal, its page, the module installed from its
-' manifest, one instance of it and an administrator, then shows the module control whose key is in "ctl".
+' manifest, one instance of it and an administrator, then shows the module control whose key is in "ctl" with its actions menu.
 
 Public Class DefaultPage
     Inherits Page
@@ -21,6 +21,11 @@ Public Class DefaultPage
         moduleControl.ID = "ModuleControl"
         moduleControl.ModuleConfiguration = _module
         ContentPane.Controls.Add(moduleControl)
+        If TypeOf moduleControl Is IActionable Then
+            For Each action As Actions.ModuleAction In CType(moduleControl, IActionable).ModuleActions
+                ContentPane.Controls.Add(New HyperLink With {.Text = action.Title, .NavigateUrl = action.Url, .CssClass = "ModuleAction"})
+            Next
+        End If
     End Sub
 
     ''' <summary>Once per start: portal 0 with its "Site Settings" module, tab 1, the module from its manifest as

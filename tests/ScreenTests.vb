@@ -21,11 +21,21 @@ Public Class ViewTests
     End Function
 
     <Test>
-    Public Sub ChoosingAReportShowsItInTheViewer()
+    Public Sub WithoutTableNavigationAReportChosenFromTheListShowsInTheViewer()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
-        browser.Get(PortalBrowser.OrdersLink)
-        StringAssert.Contains("<h3>Orders</h3>", browser.Html)
-        StringAssert.Contains("<td>Coffee</td>", browser.Html)
+        browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+        browser.Post("ModuleControl$cmdUpdate", "ModuleControl$chkShowTableNavigation", Nothing)
+        Try
+            browser.Get(PortalBrowser.Portal)
+            Dim reports As String() = Regex.Matches(browser.Html, "<option value=""(/Sales/[^""]*)""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+            CollectionAssert.AreEquivalent({"/Sales/Orders", "/Sales/Customers", "/Sales/Northern Orders"}, reports)
+            browser.Post("ModuleControl$cmbReport", "ModuleControl$cmbReport", "/Sales/Orders")
+            StringAssert.Contains("<h3>Orders</h3>", browser.Html)
+            StringAssert.Contains("<td>Coffee</td>", browser.Html)
+        Finally
+            browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+            browser.Post("ModuleControl$cmdUpdate", "ModuleControl$chkShowTableNavigation", "on")
+        End Try
     End Sub
 
     <Test>
@@ -46,16 +56,18 @@ Public Class ViewTests
     End Sub
 
     <Test>
-    Public Sub TheAdminLinksOpenTheirControls()
+    Public Sub TheAdminLinksAndTheModuleActionsOpenTheirControls()
         Dim browser As New PortalBrowser()
         browser.Get(PortalBrowser.Portal)
+        Dim actions As String() = Regex.Matches(browser.Html, "class=""ModuleAction"" href=""[^""]*ctl=(\w+)").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+        CollectionAssert.AreEquivalent({"ModuleSettings", "Servers", "FolderPermissions"}, actions)
         browser.Post("ModuleControl$lnkServerAdministration")
         StringAssert.Contains("ctl=Servers", browser.Url)
         StringAssert.Contains("ModuleControl_dgServers", browser.Html)
     End Sub
 
     <Test>
-    Public Sub OnAnotherHostATrialIsOfferedAndRefusedAndAnEmptyEmailHasItsOwnMessage()
+    Public Sub OnAnotherHostATrialAndAKeyAreRefusedAndEmptyOnesHaveTheirOwnMessages()
         Dim browser As New PortalBrowser()
         browser.Get(PortalBrowser.Portal.Replace("localhost", "127.0.0.1"))
         StringAssert.Contains("ModuleControl_LicensePanelActivateTrial", browser.Html)
@@ -64,6 +76,12 @@ Public Class ViewTests
         StringAssert.Contains("refuses every trial request", browser.Html)
         browser.Post("", "ModuleControl$cmdActivateTrial", "Start trial", "ModuleControl$txtTrialEmailAddress", "")
         StringAssert.Contains("You must enter your email address", browser.Html)
+        browser.Post("ModuleControl$lnkForceActivation")
+        browser.Post("", "ModuleControl$cmdActivate", "Activate", "ModuleControl$txtActivationKey", "KEY-1")
+        StringAssert.Contains("refuses every activation", browser.Html)
+        StringAssert.DoesNotContain("ModuleControl_ReportViewer1", browser.Html)
+        browser.Post("", "ModuleControl$cmdActivate", "Activate", "ModuleControl$txtActivationKey", "")
+        StringAssert.Contains("You must enter your activation key", browser.Html)
     End Sub
 End Class
 
