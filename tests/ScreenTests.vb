@@ -106,12 +106,15 @@ End Class
 <TestFixture>
 Public Class ModuleSettingsTests
     <Test>
-    Public Sub AStoredParameterIsPassedToTheReportAndDeletedAgain()
+    Public Sub AStoredParameterIsAddedEditedPassedToTheReportAndDeletedAgain()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
         browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
         Dim footer As String = Regex.Matches(browser.Html, "ModuleControl\$dgParms\$ctl\d+\$(?=cmdAddParm)").Cast(Of Match)().Last().Value
-        browser.Post(footer & "cmdAddParm", footer & "txtParmName", "Region", footer & "txtParmValue", "North")
+        browser.Post(footer & "cmdAddParm", footer & "txtParmName", "Region", footer & "txtParmValue", "South")
         Try
+            Dim row As String = Regex.Match(browser.Html, "ModuleControl\$dgParms\$ctl\d+\$(?=cmdEdit)").Value
+            browser.Post(row & "cmdEdit")
+            browser.Post(row & "cmdUpdateParm", row & "txtEditParmValue", "North")
             StringAssert.Contains(">North</span>", browser.Html)
             browser.Post("ModuleControl$cmdUpdate")
             browser.Get(PortalBrowser.OrdersLink)
@@ -126,6 +129,44 @@ Public Class ModuleSettingsTests
             Next
         End Try
         StringAssert.DoesNotContain(">North</span>", browser.Html)
+    End Sub
+    <Test>
+    Public Sub EveryShownFolderIsOfferedAndWithoutSelectionTheChosenReportIsShownAtOnce()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+        Dim folders As String() = Regex.Matches(Regex.Match(browser.Html, "ModuleControl_cmbFolder"">.*?</select>", RegexOptions.Singleline).Value, "value=""([^""]*)""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+        CollectionAssert.AreEquivalent({"/", "/Sales", "/Sales/Archive", "/Finance"}, folders)
+        StringAssert.DoesNotContain("id=""ModuleControl_cmbReport""", browser.Html)
+        browser.Post("ModuleControl$chkAllowSelection", "ModuleControl$chkAllowSelection", Nothing)
+        Try
+            StringAssert.DoesNotContain("ModuleControl_txtFilter", browser.Html)
+            StringAssert.Contains("<option value=""/Sales/Customers"">", browser.Html)
+            browser.Post("ModuleControl$cmdUpdate", "ModuleControl$cmbReport", "/Sales/Customers")
+            StringAssert.Contains("<h3>Customers</h3>", browser.Html)
+        Finally
+            PortalBrowser.Configure("/Sales", True)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub AFilterIsValidatedThenLimitsTheListAndCancelLeavesItUnchanged()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+        browser.Post("", "ModuleControl$cmdValidate", "Validate", "ModuleControl$txtFilter", "Orders(")
+        StringAssert.Contains("Failed, problem with filter pattern", browser.Html)
+        browser.Post("", "ModuleControl$cmdValidate", "Validate", "ModuleControl$txtFilter", "Orders$")
+        StringAssert.Contains(">Passed<", browser.Html)
+        browser.Post("ModuleControl$cmdUpdate", "ModuleControl$cmbFilterInclude", "True")
+        Try
+            browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+            browser.Post("ModuleControl$cmdCancel", "ModuleControl$txtFilter", "Customers")
+            StringAssert.DoesNotContain("Customers</a>", browser.Html)
+            StringAssert.Contains("Northern Orders</a>", browser.Html)
+        Finally
+            browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
+            browser.Post("ModuleControl$cmdUpdate", "ModuleControl$txtFilter", "")
+        End Try
+        StringAssert.Contains("Customers</a>", browser.Html)
     End Sub
 End Class
 
