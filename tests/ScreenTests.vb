@@ -87,6 +87,11 @@ End Class
 
 <TestFixture>
 Public Class ServerAdminTests
+    <SetUp>
+    Public Sub SetUp()
+        PortalSetup.EnsurePortal()
+    End Sub
+
     <Test>
     Public Sub AnAddedServerIsStoredEncryptedNeverShownAndItsConnectionTests()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
@@ -101,6 +106,31 @@ Public Class ServerAdminTests
         browser.Post(row & "cmdTest", row & "txtPassword", "wrong")
         StringAssert.Contains("There was an error", browser.Html)
     End Sub
+    <Test>
+    Public Sub AServerIsEditedCancelledUpdatedAndDeletedThenBackReturnsToView()
+        Dim browser As New PortalBrowser()
+        browser.Get(PortalBrowser.Portal & "?ctl=Servers")
+        Dim footer As String = Regex.Matches(browser.Html, "ModuleControl\$dgServers\$ctl\d+\$(?=cmdAdd)").Cast(Of Match)().Last().Value
+        browser.Post(footer & "cmdAdd", footer & "txtServerURL", "http://reports.example/ReportServer", footer & "txtUsername", "one", footer & "txtPassword", "first", footer & "cmbServerVersion", "RS2016")
+        Dim row As String = ServerRow(browser.Html, "http://reports.example/ReportServer")
+        browser.Post("", row & "imgEdit.x", "1", row & "imgEdit.y", "1")
+        browser.Post(row & "cmdCancel", row & "txtServerURL", "http://cancelled.example/ReportServer")
+        StringAssert.DoesNotContain("cancelled.example", browser.Html)
+        browser.Post("", row & "imgEdit.x", "1", row & "imgEdit.y", "1")
+        browser.Post(row & "cmdUpdate", row & "txtServerURL", "http://reports.example/RS", row & "txtPassword", "second")
+        Dim server As SSRSInfo = New SSRSController().GetServers(0).Cast(Of SSRSInfo)().Single(Function(s) s.ServerURL = "http://reports.example/RS")
+        Assert.AreEqual("second RS2016", server.Password & " " & server.ServerVersion)
+        row = ServerRow(browser.Html, "http://reports.example/RS")
+        browser.Post("", row & "imgDelete.x", "1", row & "imgDelete.y", "1")
+        StringAssert.DoesNotContain("reports.example", browser.Html)
+        browser.Post("ModuleControl$cmdBack")
+        StringAssert.DoesNotContain("ctl=", browser.Url)
+        StringAssert.Contains("ModuleControl_lnkModuleSettings", browser.Html)
+    End Sub
+
+    Private Shared Function ServerRow(html As String, serverURL As String) As String
+        Return Regex.Match(html, "id=""(ModuleControl_dgServers_ctl\d+_)lblServerURL_\d+"">" & Regex.Escape(serverURL) & "<").Groups(1).Value.Replace("_", "$")
+    End Function
 End Class
 
 <TestFixture>
@@ -191,6 +221,20 @@ Public Class FolderPermissionsTests
         End Try
         view.Get(PortalBrowser.Portal)
         StringAssert.Contains("Customers</a>", view.Html)
+    End Sub
+    <Test>
+    Public Sub CancelSavesNoPermissionAndBackReturnsToView()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        browser.Get(PortalBrowser.Portal & "?ctl=FolderPermissions")
+        browser.Post("ModuleControl$cmbFolder", "ModuleControl$cmbFolder", "/Sales")
+        Dim edit As String = Regex.Match(browser.Html, "<td>Orders</td><td>.*?</td><td align=""center""><input type=""image"" name=""([^""]*)""").Groups(1).Value
+        browser.Post("", edit & ".x", "1", edit & ".y", "1")
+        Dim managers As String = Regex.Match(browser.Html, ">Managers</span></td>\s*<td><input [^>]*name=""([^""]*)""").Groups(1).Value
+        browser.Post("ModuleControl$lnkCancel", managers, "on")
+        StringAssert.Contains("<td>Orders</td><td></td>", browser.Html)
+        Assert.AreEqual(0, New SSRSController().GetFolderPermissions(CInt(Regex.Match(browser.Html, "<option selected=""selected"" value=""(\d+)"">").Groups(1).Value), "/Sales").Count)
+        browser.Post("ModuleControl$cmdBack")
+        StringAssert.Contains("Orders</a>", browser.Html)
     End Sub
 End Class
 
