@@ -286,3 +286,21 @@ Public Class ReportPopperTests
         End Try
     End Sub
 End Class
+
+<TestFixture>
+Public Class UpgradeTests
+    <Test>
+    Public Sub TheManifestsControllerRunsEachKnownVersionsUpgradeAndNoneForAnyOther()
+        DesktopModuleController.AddDesktopModule(New DesktopModuleInfo With {.DesktopModuleID = 40, .ModuleName = "SSRS"})
+        Definitions.ModuleDefinitionController.AddModuleDefinition(New Definitions.ModuleDefinitionInfo With {.ModuleDefID = 40, .DesktopModuleID = 40, .FriendlyName = "SQL Reporting Services"})
+        ModuleControlController.AddModuleControl(New ModuleControlInfo With {.ModuleControlID = 40, .ModuleDefID = 40, .ControlKey = "Settings", .ControlSrc = "DesktopModules/SSRS/Settings.ascx"})
+        Dim manifest As New Xml.XmlDocument()
+        manifest.Load("src/MELVANIA.Modules.SSRS.dnn")
+        Dim controller As IUpgradeable = CType(Activator.CreateInstance(Type.GetType(manifest.SelectSingleNode("//businessControllerClass").InnerText, True)), IUpgradeable)
+
+        Assert.AreEqual("SSRS - Removing the old Settings.ascx control", controller.UpgradeModule("08.00.00"))
+        Assert.IsNull(ModuleControlController.GetModuleControlByControlKey("Settings", 40))
+        Assert.AreEqual("SSRS - Upgrading RS2005 Instances to SSRS", controller.UpgradeModule("06.01.00"))
+        Assert.AreEqual("SSRS - No Upgrade Performed", controller.UpgradeModule("6.1.0"))
+    End Sub
+End Class
