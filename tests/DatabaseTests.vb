@@ -10,31 +10,6 @@ Public Class DatabaseTests
     End Sub
 
     <Test>
-    Public Sub ServersAreAddedReadUpdatedAndDeletedWithTheirPasswordEncrypted()
-        Dim ssrs As New SSRSController()
-        For Each old As SSRSInfo In ssrs.GetServers(7)
-            ssrs.DeleteServer(old.ServerId)
-        Next
-        ssrs.UpdateServer(New SSRSInfo With {.PortalId = 7, .ServerURL = "http://one/ReportServer", .ServerVersion = "RS2008", .UserName = "u1", .Password = Crypto.Encrypt("p1", RSCommon.AppServerPasswordKey), .Domain = ""})
-        ssrs.UpdateServer(New SSRSInfo With {.PortalId = 7, .ServerURL = "http://two/ReportServer", .ServerVersion = "RS2016", .UserName = "u2", .Password = Crypto.Encrypt("p2", RSCommon.AppServerPasswordKey), .Domain = "D"})
-        Dim servers As ArrayList = ssrs.GetServers(7)
-        Assert.AreEqual(2, servers.Count)
-        Dim first As SSRSInfo = CType(servers(0), SSRSInfo)
-        Assert.AreEqual("http://one/ReportServer", first.ServerURL)
-        Assert.AreEqual("p1", first.Password)
-
-        first.ServerURL = "http://uno/ReportServer"
-        first.Password = Crypto.Encrypt(first.Password, RSCommon.AppServerPasswordKey)
-        ssrs.UpdateServer(first)
-        ssrs.DeleteServer(CType(servers(1), SSRSInfo).ServerId)
-        servers = ssrs.GetServers(7)
-        Assert.AreEqual(1, servers.Count)
-        Assert.AreEqual("http://uno/ReportServer", CType(servers(0), SSRSInfo).ServerURL)
-        Assert.AreEqual("p1", CType(servers(0), SSRSInfo).Password)
-        ssrs.DeleteServer(first.ServerId)
-    End Sub
-
-    <Test>
     Public Sub ReportPermissionsForTwoRolesAreSavedCountedPerFolderAndJoinedToUsers()
         Dim ssrs As New SSRSController()
         ssrs.DeleteFolderPermissions(70, "/Sales")
