@@ -62,13 +62,18 @@ Public Class PortalBrowser
         Return Html
     End Function
 
+    ''' <summary>On the open server administration screen, adds a server through the grid's footer.</summary>
+    Public Sub AddServer(url As String, username As String, password As String, version As String)
+        Dim footer As String = Regex.Matches(Html, "ModuleControl\$dgServers\$ctl\d+\$(?=cmdAdd)").Cast(Of Match)().Last().Value
+        Post(footer & "cmdAdd", footer & "txtServerURL", url, footer & "txtUsername", username, footer & "txtPassword", password, footer & "cmbServerVersion", version)
+    End Sub
+
     ''' <summary>Through the screens, as an administrator does: adds the report server stand-in when it is not listed, then sets the module's folder, report and selection in its settings.</summary>
     Public Shared Function Configure(folder As String, allowSelection As Boolean, Optional report As String = Nothing) As PortalBrowser
         Dim browser As New PortalBrowser()
         browser.Get(Portal & "?ctl=Servers")
         If Not browser.Html.Contains(">" & ServerURL & "<") Then
-            Dim footer As String = Regex.Matches(browser.Html, "ModuleControl\$dgServers\$ctl\d+\$cmdAdd").Cast(Of Match)().Last().Value.Replace("cmdAdd", "")
-            browser.Post(footer & "cmdAdd", footer & "txtServerURL", ServerURL, footer & "txtUsername", "reports", footer & "txtPassword", "reports-pass", footer & "cmbServerVersion", "RS2008")
+            browser.AddServer(ServerURL, "reports", "reports-pass", "RS2008")
         End If
         browser.Get(Portal & "?ctl=ModuleSettings")
         Dim serverId As String = Regex.Match(browser.Html, "<option[^>]*value=""(\d+)"">" & ServerURL & "<").Groups(1).Value

@@ -110,8 +110,7 @@ Public Class ServerAdminTests
     Public Sub AServerIsEditedCancelledUpdatedAndDeletedThenBackReturnsToView()
         Dim browser As New PortalBrowser()
         browser.Get(PortalBrowser.Portal & "?ctl=Servers")
-        Dim footer As String = Regex.Matches(browser.Html, "ModuleControl\$dgServers\$ctl\d+\$(?=cmdAdd)").Cast(Of Match)().Last().Value
-        browser.Post(footer & "cmdAdd", footer & "txtServerURL", "http://reports.example/ReportServer", footer & "txtUsername", "one", footer & "txtPassword", "first", footer & "cmbServerVersion", "RS2016")
+        browser.AddServer("http://reports.example/ReportServer", "one", "first", "RS2016")
         Dim row As String = ServerRow(browser.Html, "http://reports.example/ReportServer")
         browser.Post("", row & "imgEdit.x", "1", row & "imgEdit.y", "1")
         browser.Post(row & "cmdCancel", row & "txtServerURL", "http://cancelled.example/ReportServer")
@@ -205,11 +204,7 @@ Public Class FolderPermissionsTests
     <Test>
     Public Sub AReportSavedForAnotherRoleLeavesViewAndTheFolderPermissionsDeleteRestoresIt()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
-        browser.Get(PortalBrowser.Portal & "?ctl=FolderPermissions")
-        browser.Post("ModuleControl$cmbFolder", "ModuleControl$cmbFolder", "/Sales")
-        Dim edit As String = Regex.Match(browser.Html, "<td>Customers</td><td>.*?</td><td align=""center""><input type=""image"" name=""([^""]*)""").Groups(1).Value
-        browser.Post("", edit & ".x", "1", edit & ".y", "1")
-        Dim managers As String = Regex.Match(browser.Html, ">Managers</span></td>\s*<td><input [^>]*name=""([^""]*)""").Groups(1).Value
+        Dim managers As String = EditPermissions(browser, "Customers")
         Dim view As New PortalBrowser()
         Try
             browser.Post("ModuleControl$lnkSave", managers, "on")
@@ -222,20 +217,26 @@ Public Class FolderPermissionsTests
         view.Get(PortalBrowser.Portal)
         StringAssert.Contains("Customers</a>", view.Html)
     End Sub
+
     <Test>
     Public Sub CancelSavesNoPermissionAndBackReturnsToView()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
-        browser.Get(PortalBrowser.Portal & "?ctl=FolderPermissions")
-        browser.Post("ModuleControl$cmbFolder", "ModuleControl$cmbFolder", "/Sales")
-        Dim edit As String = Regex.Match(browser.Html, "<td>Orders</td><td>.*?</td><td align=""center""><input type=""image"" name=""([^""]*)""").Groups(1).Value
-        browser.Post("", edit & ".x", "1", edit & ".y", "1")
-        Dim managers As String = Regex.Match(browser.Html, ">Managers</span></td>\s*<td><input [^>]*name=""([^""]*)""").Groups(1).Value
+        Dim managers As String = EditPermissions(browser, "Orders")
         browser.Post("ModuleControl$lnkCancel", managers, "on")
         StringAssert.Contains("<td>Orders</td><td></td>", browser.Html)
         Assert.AreEqual(0, New SSRSController().GetFolderPermissions(CInt(Regex.Match(browser.Html, "<option selected=""selected"" value=""(\d+)"">").Groups(1).Value), "/Sales").Count)
         browser.Post("ModuleControl$cmdBack")
         StringAssert.Contains("Orders</a>", browser.Html)
     End Sub
+
+    ''' <summary>Opens the permissions of /Sales, edits those of the item and returns the name of the Managers role's check box.</summary>
+    Private Shared Function EditPermissions(browser As PortalBrowser, item As String) As String
+        browser.Get(PortalBrowser.Portal & "?ctl=FolderPermissions")
+        browser.Post("ModuleControl$cmbFolder", "ModuleControl$cmbFolder", "/Sales")
+        Dim edit As String = Regex.Match(browser.Html, "<td>" & item & "</td><td>.*?</td><td align=""center""><input type=""image"" name=""([^""]*)""").Groups(1).Value
+        browser.Post("", edit & ".x", "1", edit & ".y", "1")
+        Return Regex.Match(browser.Html, ">Managers</span></td>\s*<td><input [^>]*name=""([^""]*)""").Groups(1).Value
+    End Function
 End Class
 
 <TestFixture>
