@@ -28,8 +28,8 @@ Public Class DefaultPage
         End If
     End Sub
 
-    ''' <summary>Once per start: portal 0 with its "Site Settings" module, tab 1, the module from its manifest as
-    ''' module 1 on it, the roles Administrators, Registered Users and Managers, and the administrator (user 1) in the first two.</summary>
+    ''' <summary>Once per start: portal 0 with its "Site Settings" module, tab 1, the module from its manifest, its upgrades
+    ''' for the versions the manifest lists, each status written to standard output, module 1 on the tab, the roles Administrators, Registered Users and Managers, and the administrator (user 1) in the first two.</summary>
     Private Sub EnsurePortal()
         SyncLock _lock
             If _module IsNot Nothing Then Return
@@ -47,6 +47,11 @@ Public Class DefaultPage
                 id += 1
                 ModuleControlController.AddModuleControl(New ModuleControlInfo With {.ModuleControlID = id, .ModuleDefID = 1,
                     .ControlKey = moduleControl.SelectSingleNode("controlKey").InnerText, .ControlSrc = moduleControl.SelectSingleNode("controlSrc").InnerText})
+            Next
+            Dim upgrade As XmlNode = manifest.SelectSingleNode("//eventMessage[processorCommand='UpgradeModule']/attributes")
+            Dim controller As IUpgradeable = CType(Activator.CreateInstance(Type.GetType(upgrade.SelectSingleNode("businessControllerClass").InnerText, True)), IUpgradeable)
+            For Each version As String In upgrade.SelectSingleNode("upgradeVersionsList").InnerText.Split(","c)
+                Console.WriteLine("UpgradeModule " & version & ": " & controller.UpgradeModule(version))
             Next
             Dim modules As New ModuleController()
             modules.AddModule(New ModuleInfo With {.ModuleID = 2, .TabID = 2, .PortalID = 0, .FriendlyName = "Site Settings", .ModuleTitle = "Site Settings"})

@@ -245,23 +245,26 @@ Public Class FeatureControllerTests
     Public Sub AnExportedModuleImportsIntoAnotherWithItsSettingsAndParameters()
         PortalSetup.EnsurePortal()
         Dim modules As New ModuleController()
-        modules.AddModule(New ModuleInfo With {.ModuleID = 11, .TabID = 5, .PortalID = 0, .FriendlyName = "Reports"})
-        modules.AddModule(New ModuleInfo With {.ModuleID = 12, .TabID = 5, .PortalID = 0, .FriendlyName = "Reports"})
-        modules.UpdateModuleSetting(11, "folder", "/Finance")
-        modules.UpdateModuleSetting(11, "allowselection", "True")
+        modules.AddModule(New ModuleInfo With {.ModuleID = 31, .TabID = 7, .PortalID = 0, .FriendlyName = "Reports"})
+        modules.AddModule(New ModuleInfo With {.ModuleID = 32, .TabID = 8, .PortalID = 0, .FriendlyName = "Reports"})
+        modules.UpdateModuleSetting(31, "folder", "/Finance")
+        modules.UpdateModuleSetting(31, "allowselection", "True")
         Dim ssrs As New SSRSController()
-        For Each old As SSRSParameter In ssrs.GetParametersList(11).Cast(Of SSRSParameter)().Concat(ssrs.GetParametersList(12).Cast(Of SSRSParameter)())
+        For Each old As SSRSParameter In ssrs.GetParametersList(31).Cast(Of SSRSParameter)().Concat(ssrs.GetParametersList(32).Cast(Of SSRSParameter)())
             ssrs.DeleteParameters(old.ParmId)
         Next
-        ssrs.InsertParameters(New SSRSParameter With {.PortalId = 0, .ModuleId = 11, .ParmName = "Year", .ParmValue = "2024"})
+        ssrs.InsertParameters(New SSRSParameter With {.PortalId = 0, .ModuleId = 31, .ParmName = "Year", .ParmValue = "2024"})
+        Dim manifest As New Xml.XmlDocument()
+        manifest.Load("src/MELVANIA.Modules.SSRS.dnn")
+        Dim controllerType As Type = Type.GetType(manifest.SelectSingleNode("//desktopModule/businessControllerClass").InnerText, True)
 
-        Dim content As String = New Components.FeatureController With {.ModuleConfiguration = modules.GetModule(11, 5)}.ExportModule(11)
-        Call New Components.FeatureController With {.ModuleConfiguration = modules.GetModule(12, 5)}.ImportModule(12, content, RSCommon.AppVersion, 1)
+        Dim content As String = CType(Activator.CreateInstance(controllerType), IPortable).ExportModule(31)
+        CType(Activator.CreateInstance(controllerType), IPortable).ImportModule(32, content, RSCommon.AppVersion, 1)
 
-        Dim imported As Hashtable = modules.GetModule(12, 5).ModuleSettings
+        Dim imported As Hashtable = modules.GetModule(32, 8).ModuleSettings
         Assert.AreEqual("/Finance", imported("folder"))
         Assert.AreEqual("True", imported("allowselection"))
-        Dim parameter As SSRSParameter = ssrs.GetParametersList(12).Cast(Of SSRSParameter)().Single()
+        Dim parameter As SSRSParameter = ssrs.GetParametersList(32).Cast(Of SSRSParameter)().Single()
         Assert.AreEqual("Year=2024", parameter.ParmName & "=" & parameter.ParmValue)
     End Sub
 End Class
@@ -291,17 +294,18 @@ End Class
 <TestFixture>
 Public Class UpgradeTests
     <Test>
-    Public Sub TheManifestsControllerRunsEachKnownVersionsUpgradeAndNoneForAnyOther()
+    Public Sub TheManifestsControllerRunsEachListedVersionsUpgradeAndNoneForAnyOther()
         DesktopModuleController.AddDesktopModule(New DesktopModuleInfo With {.DesktopModuleID = 40, .ModuleName = "SSRS"})
         Definitions.ModuleDefinitionController.AddModuleDefinition(New Definitions.ModuleDefinitionInfo With {.ModuleDefID = 40, .DesktopModuleID = 40, .FriendlyName = "SQL Reporting Services"})
         ModuleControlController.AddModuleControl(New ModuleControlInfo With {.ModuleControlID = 40, .ModuleDefID = 40, .ControlKey = "Settings", .ControlSrc = "DesktopModules/SSRS/Settings.ascx"})
         Dim manifest As New Xml.XmlDocument()
         manifest.Load("src/MELVANIA.Modules.SSRS.dnn")
-        Dim controller As IUpgradeable = CType(Activator.CreateInstance(Type.GetType(manifest.SelectSingleNode("//businessControllerClass").InnerText, True)), IUpgradeable)
+        Dim upgrade As Xml.XmlNode = manifest.SelectSingleNode("//eventMessage[processorCommand='UpgradeModule']/attributes")
+        Dim controller As IUpgradeable = CType(Activator.CreateInstance(Type.GetType(upgrade.SelectSingleNode("businessControllerClass").InnerText, True)), IUpgradeable)
 
-        Assert.AreEqual("SSRS - Removing the old Settings.ascx control", controller.UpgradeModule("08.00.00"))
+        Dim statuses As String() = upgrade.SelectSingleNode("upgradeVersionsList").InnerText.Split(","c).Select(Function(version) controller.UpgradeModule(version)).ToArray()
+        Assert.AreEqual({"SSRS - Upgrading RS2005 Instances to SSRS", "SSRS - Removing the old Settings.ascx control"}, statuses)
         Assert.IsNull(ModuleControlController.GetModuleControlByControlKey("Settings", 40))
-        Assert.AreEqual("SSRS - Upgrading RS2005 Instances to SSRS", controller.UpgradeModule("06.01.00"))
         Assert.AreEqual("SSRS - No Upgrade Performed", controller.UpgradeModule("6.1.0"))
     End Sub
 End Class

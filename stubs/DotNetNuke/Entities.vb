@@ -82,7 +82,8 @@ End Namespace
 Namespace DotNetNuke.Entities.Modules
     Public Class ModuleInfo
         Public Property ModuleID As Integer
-        Public Property TabID As Integer
+        ''' <summary>-1 (the portal's null integer) until the module is placed on a page.</summary>
+        Public Property TabID As Integer = -1
         Public Property PortalID As Integer
         Public Property ModuleTitle As String = ""
         ''' <summary>The friendly name of the module definition it is an instance of.</summary>
@@ -106,9 +107,10 @@ Namespace DotNetNuke.Entities.Modules
             End SyncLock
         End Sub
 
+        ''' <summary>The module on the given tab; a tab of -1 finds it whatever its tab.</summary>
         Public Function GetModule(moduleId As Integer, tabId As Integer) As ModuleInfo
             SyncLock _modules
-                Return _modules.Find(Function(m) m.ModuleID = moduleId AndAlso m.TabID = tabId)
+                Return _modules.Find(Function(m) m.ModuleID = moduleId AndAlso (tabId = -1 OrElse m.TabID = tabId))
             End SyncLock
         End Function
 
