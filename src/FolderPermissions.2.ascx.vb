@@ -408,6 +408,8 @@ Partial Public Class FolderPermissions
         Dim objServer As SSRSInfo
         Dim objServers As ArrayList
         objServers = CType(Session("Servers"), ArrayList)
+        ' A session that lost the list reads it again.
+        If objServers Is Nothing Then objServers = New SSRSController().GetServers(PortalId)
 
         For Each objServer In objServers
             ' If no server matches, the session keeps the previous server and the grid is rebuilt
@@ -427,7 +429,12 @@ Partial Public Class FolderPermissions
         ' to avoid duplicate rows.
         tblReports.Rows.Clear()
 
-        Go()
+        ' A server that cannot be reached or refuses the login is reported in the module.
+        Try
+            Go()
+        Catch exc As Exception
+            DotNetNuke.Services.Exceptions.Exceptions.ProcessModuleLoadException(Me, exc)
+        End Try
 
     End Sub
 

@@ -344,12 +344,14 @@ Partial Public Class FolderPermissions
     End Sub
 
     ''' <summary>
-    ''' Finds the chosen id in the cached server list, copies that server's connection details into
-    ''' session, and then reloads the folders and grid through Go. If no entry matches, the previous
-    ''' server's details stay in session.
+    ''' Finds the chosen id in the cached server list, read again if the session lost it, copies
+    ''' that server's connection details into session, and then clears the rows Page_Load built and
+    ''' reloads the folders and grid through Go, whose errors the module shows. If no entry
+    ''' matches, the previous server's details stay in session.
     ''' </summary>
     Private Sub SelectServer(ByVal Server As String)
         Dim servers As ArrayList = CType(Session(Global.Localization.StringTable.Text64()), ArrayList)
+        If servers Is Nothing Then servers = New SSRSController().GetServers(PortalId)
         For Each row As SSRSInfo In servers
             If row.ServerId = Server Then
                 Session(Global.Localization.StringTable.Text56()) = row.ServerId
@@ -360,7 +362,12 @@ Partial Public Class FolderPermissions
                 Session(Global.Localization.StringTable.Text63()) = row.ServerVersion
             End If
         Next
-        Go()
+        tblReports.Rows.Clear()
+        Try
+            Go()
+        Catch exc As Exception
+            DotNetNuke.Services.Exceptions.Exceptions.ProcessModuleLoadException(Me, exc)
+        End Try
     End Sub
     ''' <summary>
     ''' Restores the folder stored in session under Text32 when that entry differs from Text2.

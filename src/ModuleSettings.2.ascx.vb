@@ -119,18 +119,20 @@ Partial Class ModuleSettings
                 End If
 
                 ' Folder and report go into the session so SetFolder and SetReport can select
-                ' them once the lists are loaded from the server. When nothing is saved, any
-                ' value already in the session is left in place.
+                ' them once the lists are loaded from the server. When nothing is saved, a value
+                ' left in the session by another module is cleared.
                 If CType(Settings("folder"), String) <> "" Then
                     _folder = CType(Settings("folder"), String)
                     Session("Folder") = _folder
-
+                Else
+                    Session("Folder") = ""
                 End If
 
                 If CType(Settings("report"), String) <> "" Then
                     _report = CType(Settings("report"), String)
                     Session("Report") = _report
-
+                Else
+                    Session("Report") = ""
                 End If
 
                 If CType(Settings("allowpassuserinfo"), String) <> "" Then
@@ -620,9 +622,14 @@ Partial Class ModuleSettings
 
                     Dim reports As ArrayList = New ArrayList()
                     ' This listing is non-recursive, so only reports directly in the chosen
-                    ' folder appear. Errors from the report service are not caught in this
-                    ' method and pass to the caller.
-                    Dim items As ReportingService2005.CatalogItem() = rs2005service.ListChildren(cmbFolder.SelectedValue.ToString(), False)
+                    ' folder appear. An error from the report service is shown in the module.
+                    Dim items As ReportingService2005.CatalogItem()
+                    Try
+                        items = rs2005service.ListChildren(cmbFolder.SelectedValue.ToString(), False)
+                    Catch exc As Exception
+                        Exceptions.ProcessModuleLoadException(Me, exc)
+                        Return
+                    End Try
 
                     For Each item As ReportingService2005.CatalogItem In items
                         ' Linked reports are listed alongside ordinary reports. Folders, data
@@ -808,9 +815,10 @@ Partial Class ModuleSettings
         ' get the correct user_name/password from the list
         Dim objServerInfo As SSRSInfo
         ' This relies on the server list that LoadSettings put in the session on the first
-        ' request. If the session has lost it, objServers is Nothing and the loop throws. If
-        ' no id matches, the previous server's URL and credentials stay in the session.
+        ' request. If the session has lost it, the list is read again. If no id matches, the
+        ' previous server's URL and credentials stay in the session.
         ' ServerId is compared with a string through VB conversion.
+        If objServers Is Nothing Then objServers = New SSRSController().GetServers(PortalId)
         For Each objServerInfo In objServers
 
             If objServerInfo.ServerId = strServerId Then

@@ -121,6 +121,8 @@ Partial Class ModuleSettings
                     ' reselects the folder from that slot.
                     strSessionFolder = CStr(Settings(StringTable.Text212()))
                     Session(StringTable.Text32()) = strSessionFolder
+                Else
+                    Session(StringTable.Text32()) = String.Empty
                 End If
                 If CStr(Settings(StringTable.Text215())) <> StringTable.Text2() Then
                     ' Likewise, the stored report is parked in the StringTable.Text79 slot so
@@ -128,6 +130,8 @@ Partial Class ModuleSettings
                     ' cmbReport.
                     strSessionReport = CStr(Settings(StringTable.Text215()))
                     Session(StringTable.Text79()) = strSessionReport
+                Else
+                    Session(StringTable.Text79()) = String.Empty
                 End If
                 If CStr(Settings(StringTable.Text218())) <> StringTable.Text2() Then
                     chkAllowPassUserInfo.Checked = CType(Settings(StringTable.Text218()), Boolean)
@@ -622,9 +626,8 @@ Partial Class ModuleSettings
     End Sub
 
     ''' <summary>
-    ''' Lists the reports directly inside the selected folder. There is no Try here, so a server
-    ''' error propagates to the caller: LoadSettings' Catch when called from ToggleReportCombo
-    ''' during the load.
+    ''' Lists the reports directly inside the selected folder. A server error is shown in the
+    ''' module.
     ''' </summary>
     Sub GetReports()
         ' Reads as (SelectedValue Is Nothing) = False, i.e. a folder value exists, and only
@@ -650,7 +653,12 @@ Partial Class ModuleSettings
                 Dim objCatalogReportItems As ReportingService2005.CatalogItem()
 
                 'build an array of reports
-                objCatalogReportItems = rs.ListChildren(CType(cmbFolder.SelectedValue.ToString, String), False)
+                Try
+                    objCatalogReportItems = rs.ListChildren(CType(cmbFolder.SelectedValue.ToString, String), False)
+                Catch exc As Exception
+                    DotNetNuke.Services.Exceptions.Exceptions.ProcessModuleLoadException(Me, exc)
+                    Return
+                End Try
                 For Each objCatalogReportItem In objCatalogReportItems
 
                     'ensure that only selects reports that are not hidden and which have a parent folder
@@ -819,13 +827,15 @@ Partial Class ModuleSettings
     End Sub
 
     ''' <summary>
-    ''' Relies on the server list LoadSettings cached in Session. The matching server's details
-    ''' replace those in Session before Go re-lists folders and reports.
+    ''' Relies on the server list LoadSettings cached in Session, read again if the session lost
+    ''' it. The matching server's details replace those in Session before Go re-lists folders and
+    ''' reports.
     ''' </summary>
     Private Sub ReportServerSelectChange(ByVal ReportServerId As String)
         'set the report server properties via the selected reportserver id
         Dim arrServers As ArrayList
         arrServers = CType(Session(StringTable.Text64()), ArrayList)
+        If arrServers Is Nothing Then arrServers = New SSRSController().GetServers(PortalId)
         For Each objSSRSServer As SSRSInfo In arrServers
             ' If no cached server has this id, Session keeps the previous server's details and Go
             ' queries that server again.

@@ -70,7 +70,7 @@ Public Class MyTokens
             End If
         End SyncLock
 
-        hasTokens = HttpRuntime.Cache.Get(cacheKeyHasTokens).ToString()
+        hasTokens = CStr(HttpRuntime.Cache.Get(cacheKeyHasTokens))
         If hasTokens = StringTable.Text37() Then
             tokenizeMethod = CType(HttpRuntime.Cache.Get(cacheKeyTokenReplaceMethod), MethodInfo)
             ' If the method entry has left the cache while the flag stays, the flag is removed and

@@ -44,11 +44,11 @@ Partial Public Class ServerAdmin
   End Sub
 
     ''' <summary>
-    ''' The footer stays hidden until an insert or update turns it back on.
+    ''' Leaving edit mode brings the footer with the add-server inputs back.
     ''' </summary>
     Protected Sub dgServers_CancelCommand(source As Object, e As DataGridCommandEventArgs) Handles dgServers.CancelCommand
         dgServers.EditItemIndex = -1
-        dgServers.ShowFooter = False
+        dgServers.ShowFooter = True
         BindData()
     End Sub
 
@@ -80,13 +80,12 @@ Partial Public Class ServerAdmin
                 txtPassword = e.Item.FindControl("txtPassword")
 
                 ' In edit mode the typed text is copied into the value attribute so it is rendered
-                ' back into the box. The footer path reads that attribute instead; if the
-                ' attribute is missing, the error is shown through the catch below.
+                ' back into the box. The footer path reads the typed text as well.
                 If dgServers.EditItemIndex > -1 Then 'edit mode
                     strPassword = txtPassword.Text
                     txtPassword.Attributes.Add("value", txtPassword.Text)
                 Else 'footer
-                    strPassword = txtPassword.Attributes("value").ToString
+                    strPassword = txtPassword.Text
                 End If
 
                 Dim rsInfo As New SSRSInfo

@@ -39,7 +39,7 @@ Public Class ServerAdmin
 
     Protected Sub dgServers_CancelCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgServers.CancelCommand
         dgServers.EditItemIndex = -1
-        dgServers.ShowFooter = False
+        dgServers.ShowFooter = True
         BindData()
     End Sub
 

@@ -172,6 +172,7 @@ Partial Public Class View
                            If CStr(Settings("disablequerystring")) <> "" Then
                                blnDisableQuerystring = CBool(Settings("disablequerystring"))
                            End If
+                           Session("blnDisableQuerystring") = blnDisableQuerystring
                            If CStr(Settings("showback")) <> "" Then
                                ReportViewer1.ShowBackButton = CBool(Settings("showback"))
                            Else
@@ -451,6 +452,7 @@ Partial Public Class View
                        strDomain = CStr(Session("strDomain"))
                        strFolder = CStr(Session("strFolder"))
                        blnShowTableNavigation = CBool(Session("blnShowTableNavigation"))
+                       blnDisableQuerystring = CBool(Session("blnDisableQuerystring"))
                        blnDisplayFolderName = CBool(Session("blnDisplayFolderName"))
                        blnDisplayReportName = CBool(Session("blnDisplayReportName"))
                        blnAutoExport = CBool(Session("blnAutoExport"))
@@ -732,15 +734,16 @@ Partial Public Class View
                ReportName = ProcessExportReportName(ReportName)
                Response.AddHeader("Content-disposition", "filename=" & ReportName & fileExtension)
                Response.BinaryWrite(bytes)
+               Response.End()
            Catch ex As Exception
            End Try
        End Sub
 
        Private Function ProcessExportReportName(ByVal ReportName As String) As String
-           Dim exportFileName As String = CStr(Session("strExportFileName"))
+           Dim exportFileName As String = strExportFileName
            Dim tokens As New List(Of String)
            Dim pattern As String = "\[(.*?\])"
-           Dim tokenMatches As MatchCollection = Regex.Matches(CStr(Session("strExportFileName")), pattern)
+           Dim tokenMatches As MatchCollection = Regex.Matches(strExportFileName, pattern)
            Dim tokenText As String
            For Each tokenMatch As Match In tokenMatches
                tokenText = tokenMatch.Groups(1).Value
@@ -755,7 +758,7 @@ Partial Public Class View
                    If token.ToLower = "[reportname]" Then
                        exportFileName = exportFileName.Replace(token, ReportName)
                    ElseIf token.Contains("[[") And token.Contains("]]") Then
-                       exportFileName = exportFileName.Replace(token, Session(token.Replace("[[", "").Replace("]]", "")).ToString)
+                       exportFileName = exportFileName.Replace(token, CStr(Session(token.Replace("[[", "").Replace("]]", ""))))
                    ElseIf token.Contains(":") And token.Contains("[") And token.Contains("]") Then
                        Try
                            Dim tokenValue As String = MyTokens.Tokenize(token, Nothing, False, True)
@@ -788,7 +791,7 @@ Partial Public Class View
                    End If
                Next
            Else
-               exportFileName = CStr(Session("strExportFileName"))
+               exportFileName = strExportFileName
            End If
            Return exportFileName
        End Function
@@ -941,6 +944,7 @@ Partial Public Class View
            Dim SSRSDB As New SSRSController
            moduleParms = SSRSDB.GetParametersList(ModuleId)
 
+           DatePickers.Value = ""
            For Each parmInfo In parmInfos
                If parmInfo.DataType = Microsoft.Reporting.WebForms.ParameterDataType.DateTime Then
                    DatePickers.Value = parmInfo.Prompt & "," & DatePickers.Value

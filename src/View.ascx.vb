@@ -186,6 +186,7 @@ Partial Class View
                         If CStr(Settings(StringTable.Text352())) <> StringTable.Text2() Then
                             _RequireParamsFromSettings = CBool(Settings(StringTable.Text352()))
                         End If
+                        SessionValue(StringTable.Text352()) = _RequireParamsFromSettings.ToString
 
                         If CStr(Settings(StringTable.Text93())) <> StringTable.Text2() Then
                             ReportViewer1.ShowBackButton = CBool(Settings(StringTable.Text93()))
@@ -488,7 +489,8 @@ Partial Class View
                     _AutoExport = CBool(SessionValue(StringTable.Text422()))
                     _ExportFormat = CStr(SessionValue(StringTable.Text423()))
                     _ExportFileName = CStr(SessionValue(StringTable.Text424()))
-                    _CustomParameterPanel = CBool(SessionValue(StringTable.Text432()))
+                    _CustomParameterPanel = CBool(SessionValue(StringTable.Text425()))
+                    _RequireParamsFromSettings = CBool(SessionValue(StringTable.Text352()))
                     _ParameterForPageTitle = CStr(SessionValue(StringTable.Text414()))
                     _RequirePermissions = CBool(SessionValue(StringTable.Text420()))
 
@@ -871,6 +873,7 @@ Partial Class View
 
             ' write out to screen
             Response.BinaryWrite(renderedBytes)
+            Response.End()
 
 
         Catch Ex As Exception
@@ -882,10 +885,10 @@ Partial Class View
 
     Private Function ResolveTokens(ByVal reportName As String) As String
 
-        Dim reportPath As String = CStr(SessionValue(StringTable.Text424()))
+        Dim reportPath As String = _ExportFileName
         Dim tokenReportName As List(Of String) = New List(Of String)
         Dim patternCorrect As String = StringTable.Text459()
-        Dim matches As MatchCollection = Regex.Matches(CStr(SessionValue(StringTable.Text424())), patternCorrect)
+        Dim matches As MatchCollection = Regex.Matches(_ExportFileName, patternCorrect)
 
         For Each match As Match In matches
             Dim getcurrent As String = match.Groups(1).Value
@@ -939,7 +942,7 @@ Partial Class View
                 End If
             Next tokenName
         Else
-            reportPath = CStr(SessionValue(StringTable.Text424()))
+            reportPath = _ExportFileName
         End If
 
         Return reportPath
@@ -1140,6 +1143,7 @@ Partial Class View
         Dim objSSRSParamController As New SSRSController
         Dim objSSRSParameters As ArrayList = objSSRSParamController.GetParametersList(ModuleId)
 
+        DatePickers.Value = String.Empty
         For Each prm As ReportParameterInfo In prms
             If prm.DataType = ParameterDataType.DateTime Then
                 DatePickers.Value = prm.Prompt & StringTable.Text503() & DatePickers.Value

@@ -5,6 +5,7 @@ Imports System.Text.RegularExpressions
 Public Class PortalBrowser
     Public Const Portal As String = "http://localhost:8080/Default.aspx"
     Public Const ServerURL As String = "http://127.0.0.1:8080/ReportServer"
+    Public Const RefusingServerURL As String = "http://localhost:8080/ReportServer"
     Public Const OrdersLink As String = Portal & "?tabid=1&ItemPath=%2FSales%2FOrders&EnumType=Report"
     Private ReadOnly _cookies As New CookieContainer()
     Public Html, Url As String
@@ -62,11 +63,26 @@ Public Class PortalBrowser
         Return Html
     End Function
 
-    ''' <summary>On the open server administration screen, adds a server through the grid's footer.</summary>
-    Public Sub AddServer(url As String, username As String, password As String, version As String)
+    ''' <summary>On the open server administration screen, adds a server through the grid's footer, or with the command cmdTest tests it.</summary>
+    Public Sub AddServer(url As String, username As String, password As String, version As String, Optional command As String = "cmdAdd")
         Dim footer As String = Regex.Matches(Html, "ModuleControl\$dgServers\$ctl\d+\$(?=cmdAdd)").Cast(Of Match)().Last().Value
-        Post(footer & "cmdAdd", footer & "txtServerURL", url, footer & "txtUsername", username, footer & "txtPassword", password, footer & "cmbServerVersion", version)
+        Post(footer & command, footer & "txtServerURL", url, footer & "txtUsername", username, footer & "txtPassword", password, footer & "cmbServerVersion", version)
     End Sub
+
+    ''' <summary>On the server administration screen, adds the report server stand-in under another address with a password it refuses, and returns its id.</summary>
+    Public Function AddRefusingServer() As Integer
+        [Get](Portal & "?ctl=Servers")
+        AddServer(RefusingServerURL, "reports", "wrong", "RS2008")
+        Return New SSRSController().GetServers(0).Cast(Of SSRSInfo)().First(Function(s) s.ServerURL = RefusingServerURL).ServerId
+    End Function
+
+    ''' <summary>Opens the screen and posts its form back from a new session, as after the session is lost, choosing the server.</summary>
+    Public Function ChooseServerInANewSession(screen As String, serverId As Integer) As PortalBrowser
+        [Get](Portal & "?ctl=" & screen)
+        Dim lost As New PortalBrowser With {.Html = Html, .Url = Url}
+        lost.Post("ModuleControl$cmbReportServer", "ModuleControl$cmbReportServer", CStr(serverId))
+        Return lost
+    End Function
 
     ''' <summary>Through the screens, as an administrator does: adds the report server stand-in when it is not listed, then sets the module's folder, report and selection in its settings.</summary>
     Public Shared Function Configure(folder As String, allowSelection As Boolean, Optional report As String = Nothing) As PortalBrowser

@@ -21,20 +21,20 @@ Public Class ViewTests
     End Function
 
     <Test>
-    Public Sub WithoutTableNavigationAReportChosenFromTheListShowsInTheViewer()
+    Public Sub WithoutTableNavigationAReportChosenFromTheListShowsInTheViewerWithoutDisabledQueryStringValues()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
         browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
-        browser.Post("ModuleControl$cmdUpdate", "ModuleControl$chkShowTableNavigation", Nothing)
+        browser.Post("ModuleControl$cmdUpdate", "ModuleControl$chkShowTableNavigation", Nothing, "ModuleControl$chkDisableQuerystring", "on")
         Try
-            browser.Get(PortalBrowser.Portal)
+            browser.Get(PortalBrowser.Portal & "?Region=North")
             Dim reports As String() = Regex.Matches(browser.Html, "<option value=""(/Sales/[^""]*)""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
             CollectionAssert.AreEquivalent({"/Sales/Orders", "/Sales/Customers", "/Sales/Northern Orders"}, reports)
             browser.Post("ModuleControl$cmbReport", "ModuleControl$cmbReport", "/Sales/Orders")
             StringAssert.Contains("<h3>Orders</h3>", browser.Html)
-            StringAssert.Contains("<td>Coffee</td>", browser.Html)
+            StringAssert.Contains("<td>South</td>", browser.Html)
         Finally
             browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
-            browser.Post("ModuleControl$cmdUpdate", "ModuleControl$chkShowTableNavigation", "on")
+            browser.Post("ModuleControl$cmdUpdate", "ModuleControl$chkShowTableNavigation", "on", "ModuleControl$chkDisableQuerystring", Nothing)
         End Try
     End Sub
 
@@ -48,6 +48,7 @@ Public Class ViewTests
             browser.Get(PortalBrowser.OrdersLink)
             Assert.AreEqual("filename=admin Orders.xls", browser.Headers("Content-disposition"))
             StringAssert.StartsWith("Region,Product,Amount", browser.Html)
+            StringAssert.DoesNotContain("<html>", browser.Html)
         Finally
             browser.Get(PortalBrowser.Portal & "?ctl=ModuleSettings")
             browser.Post("ModuleControl$chkAutoExport", "ModuleControl$chkAutoExport", Nothing)
@@ -97,6 +98,8 @@ Public Class ServerAdminTests
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
         browser.Get(PortalBrowser.Portal & "?ctl=Servers")
         StringAssert.DoesNotContain("reports-pass", browser.Html)
+        browser.AddServer(PortalBrowser.ServerURL, "reports", "reports-pass", "RS2008", "cmdTest")
+        StringAssert.Contains("Connection to report server is OK.", browser.Html)
         Dim server As SSRSInfo = New SSRSController().GetServers(0).Cast(Of SSRSInfo)().First(Function(s) s.ServerURL = PortalBrowser.ServerURL)
         Assert.AreEqual("reports-pass", server.Password)
         Dim row As String = Regex.Match(browser.Html, "ModuleControl\$dgServers\$ctl\d+\$(?=imgEdit)").Value
@@ -197,6 +200,21 @@ Public Class ModuleSettingsTests
         End Try
         StringAssert.Contains("Customers</a>", browser.Html)
     End Sub
+
+    <Test>
+    Public Sub AServerThatRefusesTheLoginChosenAfterTheSessionIsLostShowsWhyItsFoldersAndReportsAreNotListed()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", False)
+        Dim refusing As Integer = browser.AddRefusingServer()
+        Try
+            Dim lost As PortalBrowser = browser.ChooseServerInANewSession("ModuleSettings", refusing)
+            StringAssert.Contains("There was a problem connecting to the following report service: " & PortalBrowser.RefusingServerURL, lost.Html)
+            lost.Post("ModuleControl$cmbFolder", "ModuleControl$cmbFolder", "/Finance")
+            StringAssert.Contains("dnnFormError", lost.Html)
+        Finally
+            Call New SSRSController().DeleteServer(refusing)
+            PortalBrowser.Configure("/Sales", True)
+        End Try
+    End Sub
 End Class
 
 <TestFixture>
@@ -227,6 +245,18 @@ Public Class FolderPermissionsTests
         Assert.AreEqual(0, New SSRSController().GetFolderPermissions(CInt(Regex.Match(browser.Html, "<option selected=""selected"" value=""(\d+)"">").Groups(1).Value), "/Sales").Count)
         browser.Post("ModuleControl$cmdBack")
         StringAssert.Contains("Orders</a>", browser.Html)
+    End Sub
+
+    <Test>
+    Public Sub AnotherServerChosenAfterTheSessionIsLostIsConnectedTo()
+        Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
+        Dim refusing As Integer = browser.AddRefusingServer()
+        Try
+            Dim lost As PortalBrowser = browser.ChooseServerInANewSession("FolderPermissions", refusing)
+            StringAssert.Contains("There was a problem connecting to the following report service: " & PortalBrowser.RefusingServerURL, lost.Html)
+        Finally
+            Call New SSRSController().DeleteServer(refusing)
+        End Try
     End Sub
 
     ''' <summary>Opens the permissions of /Sales, edits those of the item and returns the name of the Managers role's check box.</summary>

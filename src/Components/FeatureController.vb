@@ -326,7 +326,7 @@ Namespace Components
             End If
 
             If ReportSettings IsNot Nothing Then
-                For Each PageNode As XmlNode In ReportSettings.SelectNodes("setting")
+                For Each PageNode As XmlNode In _XmlNode.SelectNodes("settings")
                     Dim objModules As New ModuleController
                     If PageNode.SelectSingleNode(SSRSSetting_Button_Add_Page) IsNot Nothing Then
                         objModules.UpdateModuleSetting(ModuleID, SSRSSetting_Button_Add_Page, PageNode.SelectSingleNode(SSRSSetting_Button_Add_Page).InnerText)
