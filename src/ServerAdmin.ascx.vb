@@ -2,8 +2,8 @@
 ' grid: listing, inline edit, delete, adding through the footer row, and a connection test. Every
 ' change goes through SSRSController and ends with BindData, which reloads the portal's servers
 ' and rebinds the grid. The footer row holds the fields for a new server; it is hidden while a row
-' is edited and shown again after a save or a cancel. A blank password on edit or test falls back to the
-' stored one through GetPassword.
+' is edited and shown again after a save or a cancel. A blank password on edit or test falls back
+' to the stored one through GetPassword.
 Imports DotNetNuke.Abstractions
 Imports DotNetNuke.Common.Utilities
 Imports DotNetNuke.Entities
