@@ -248,7 +248,7 @@ Public Class FolderPermissionsTests
     End Sub
 
     <Test>
-    Public Sub AnotherServerChosenAfterTheSessionIsLostIsConnectedTo()
+    Public Sub AServerThatRefusesTheLoginChosenAfterTheSessionIsLostIsReportedAndNotAPageError()
         Dim browser As PortalBrowser = PortalBrowser.Configure("/Sales", True)
         Dim refusing As Integer = browser.AddRefusingServer()
         Try
