@@ -53,7 +53,7 @@ Partial Public Class View
        Private blnDisplayReportName As Boolean
        Private blnDisplayFolderName As Boolean
        Private blnAutoExport As Boolean
-       Private blnForceForceModuleReportPermissions As Boolean
+       Private blnForceModuleReportPermissions As Boolean
        Private blnNewWindow As Boolean
        Private intZoomMode As Integer
        Private Activated As Boolean
@@ -148,7 +148,7 @@ Partial Public Class View
 
                            If CStr(Settings("folder")) <> "" Then
                                strFolder = CStr(Settings("folder"))
-                               Session("strFolder") = CStr(strFolder)
+                               Session("strFolder") = strFolder
                            End If
                            If CStr(Settings("report")) <> "" Then
                                strReport = CStr(Settings("report"))
@@ -161,7 +161,7 @@ Partial Public Class View
                            End If
                            If CStr(Settings("pagetitle")) <> "" Then
                                strPageTitle = CStr(Settings("pagetitle"))
-                               Session("strPageTitle") = CStr(strPageTitle)
+                               Session("strPageTitle") = strPageTitle
                            End If
                            If CStr(Settings("allowselection")) <> "" Then
                                blnAllowSelection = CBool(Settings("allowselection"))
@@ -240,9 +240,9 @@ Partial Public Class View
 
                            If CStr(Settings("height")) <> "" Then
                                ReportViewer1.Height = CInt(CStr(Settings("height")))
-                               Height.Value = CStr(Settings("height")).ToString
+                               Height.Value = CStr(Settings("height"))
                            Else
-                               ReportViewer1.Height = CInt("400")
+                               ReportViewer1.Height = 400
                                Height.Value = "400"
                            End If
 
@@ -292,9 +292,9 @@ Partial Public Class View
                            End If
 
                            If CStr(Settings("forcemodulereportpermissions")) <> "" Then
-                               blnForceForceModuleReportPermissions = CBool(Settings("forcemodulereportpermissions"))
+                               blnForceModuleReportPermissions = CBool(Settings("forcemodulereportpermissions"))
                            End If
-                           Session("blnforcemodulereportpermissions") = blnForceForceModuleReportPermissions
+                           Session("blnforcemodulereportpermissions") = blnForceModuleReportPermissions
 
                            If CStr(Settings("documentmapcollapsed")) <> "" Then
                                ReportViewer1.DocumentMapCollapsed = CBool(Settings("documentmapcollapsed"))
@@ -323,14 +323,14 @@ Partial Public Class View
                            If CStr(Settings("exportformat")) <> "" Then
                                strExportFormat = CStr(Settings("exportformat"))
                            End If
-                           Session("strExportFormat") = CStr(strExportFormat)
+                           Session("strExportFormat") = strExportFormat
 
                            If CStr(Settings("exportfilename")) <> "" Then
                                strExportFileName = CStr(Settings("exportfilename"))
                            Else
                                strExportFileName = "[ReportName]"
                            End If
-                           Session("strExportFileName") = CStr(strExportFileName)
+                           Session("strExportFileName") = strExportFileName
 
                            If CStr(Settings("newwindow")) <> "" Then
                                blnNewWindow = CStr(Settings("newwindow"))
@@ -460,7 +460,7 @@ Partial Public Class View
                        strExportFileName = CStr(Session("strExportFileName"))
                        blnNewWindow = CBool(Session("blnnewwindow"))
                        strPageTitle = CStr(Session("strPageTitle"))
-                       blnForceForceModuleReportPermissions = CBool(Session("blnforcemodulereportpermissions"))
+                       blnForceModuleReportPermissions = CBool(Session("blnforcemodulereportpermissions"))
 
                        If strPageTitle IsNot Nothing AndAlso strPageTitle <> "" Then
                            PageTitle.Value = ReplaceTokens(strPageTitle)
@@ -812,11 +812,11 @@ Partial Public Class View
            End If
            ReportViewer1.ServerReport.ReportServerCredentials = credentials
            ReportViewer1.ServerReport.ReportServerUrl = New Uri(serverUri.GetReportServer(New Uri(strReportService)).ToString)
-           If Request("ItemPath") IsNot Nothing AndAlso Request("EnumType") = "Report" AndAlso CanViewItem(Request("ItemPath").ToString, "Report") Then
-               ReportViewer1.ServerReport.ReportPath = Request("ItemPath").ToString
-               Session("strReport") = Request("ItemPath").ToString
+           If Request("ItemPath") IsNot Nothing AndAlso Request("EnumType") = "Report" AndAlso CanViewItem(Request("ItemPath"), "Report") Then
+               ReportViewer1.ServerReport.ReportPath = Request("ItemPath")
+               Session("strReport") = Request("ItemPath")
                SetParms(True)
-               ReportViewer1.ServerReport.DisplayName = ProcessExportReportName(StripOutReportName(Request("ItemPath").ToString))
+               ReportViewer1.ServerReport.DisplayName = ProcessExportReportName(StripOutReportName(Request("ItemPath")))
                If blnNewWindow Then
                    If blnAllowSelection Then
                        Dim _navigationManager As DotNetNuke.Abstractions.INavigationManager = DependencyProvider.GetRequiredService(Of DotNetNuke.Abstractions.INavigationManager)()
@@ -829,7 +829,7 @@ Partial Public Class View
                    PopReport()
                Else
                    lblReportName.Visible = blnDisplayReportName
-                   lblReportName.Text = StripOutReportName(Request("ItemPath").ToString) & " "
+                   lblReportName.Text = StripOutReportName(Request("ItemPath")) & " "
                    ReportViewer1.Visible = True
                    tblReports.Visible = False
                    lnkUp.Visible = False
@@ -844,10 +844,10 @@ Partial Public Class View
                        lnkNavigation.Visible = False
                    End If
                    If Request("ExportFormat") IsNot Nothing Then
-                       strExportFormat = Request("ExportFormat").ToString
+                       strExportFormat = Request("ExportFormat")
                    End If
                    If Request("ExportFileName") IsNot Nothing Then
-                       strExportFileName = Request("ExportFileName").ToString
+                       strExportFileName = Request("ExportFileName")
                    End If
                    If (Request("NoExport") Is Nothing AndAlso blnAutoExport) Or Request("ExportFormat") IsNot Nothing Then
                        ExportReport(Trim(lblReportName.Text))
@@ -881,7 +881,7 @@ Partial Public Class View
                        lblReportName.Visible = blnDisplayReportName
                        lblReportName.Text = StripOutReportName(strReport) & " "
                        If Request("ExportFormat") IsNot Nothing Then
-                           strExportFormat = Request("ExportFormat").ToString
+                           strExportFormat = Request("ExportFormat")
                            ExportReport(Trim(lblReportName.Text))
                        ElseIf Request("NoExport") Is Nothing AndAlso blnAutoExport Then
                            ExportReport(strReport)
@@ -1139,7 +1139,7 @@ Partial Public Class View
                            blnShowItem = True
                        End If
                        If blnShowItem Then
-                           blnHasPermissions = blnForceForceModuleReportPermissions
+                           blnHasPermissions = blnForceModuleReportPermissions
                            blnUserHasPermission = False
                            For Each permission As SSRSUserItemPermission In permissions
                                If CInt(Session("strServerId").ToString) = permission.ServerId AndAlso item.Path = permission.ItemPath AndAlso strEnumType = permission.EnumType Then
@@ -1163,9 +1163,9 @@ Partial Public Class View
                            descriptionCell.CssClass = "ReportTableItemDescription"
                            iconCell.Text = "<img src='" & TemplateSourceDirectory & "/images/" & strEnumType & ".gif'>"
                            Dim _navigationManager As DotNetNuke.Abstractions.INavigationManager = DependencyProvider.GetRequiredService(Of DotNetNuke.Abstractions.INavigationManager)()
-                           itemCell.Text = "<a href='" & _navigationManager.NavigateURL(TabId, String.Empty, "ItemPath=" & item.Path, "EnumType=" & strEnumType) & "'>" & item.Name.ToString & "</a>"
+                           itemCell.Text = "<a href='" & _navigationManager.NavigateURL(TabId, String.Empty, "ItemPath=" & item.Path, "EnumType=" & strEnumType) & "'>" & item.Name & "</a>"
                            If item.Description IsNot Nothing Then
-                               descriptionCell.Text = item.Description.ToString
+                               descriptionCell.Text = item.Description
                            Else
                                descriptionCell.Text = ""
                            End If
@@ -1199,7 +1199,7 @@ Partial Public Class View
                        blnShowItem = True
                    End If
                    If blnShowItem Then
-                       blnHasPermissions = blnForceForceModuleReportPermissions
+                       blnHasPermissions = blnForceModuleReportPermissions
                        blnUserHasPermission = False
                        strEnumType = "Report"
                        For Each permission As SSRSUserItemPermission In permissions
@@ -1237,7 +1237,7 @@ Partial Public Class View
            Dim SSRSDB As New SSRSController
            Dim serverId As Integer = CInt(Session("strServerId").ToString)
            Dim permissions As ArrayList = SSRSDB.GetUserItemPermissions(serverId)
-           Dim blnHasPermissions As Boolean = blnForceForceModuleReportPermissions
+           Dim blnHasPermissions As Boolean = blnForceModuleReportPermissions
            Dim blnUserHasPermission As Boolean = False
            For Each permission As SSRSUserItemPermission In permissions
                If serverId = permission.ServerId AndAlso itemPath = permission.ItemPath AndAlso enumType = permission.EnumType Then
