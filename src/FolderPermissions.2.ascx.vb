@@ -1,4 +1,3 @@
-Imports MELVANIA.SSRSLibrary
 Imports DotNetNuke.Common.Utilities
 Imports System.Web
 Imports System.IO
@@ -145,12 +144,12 @@ Partial Public Class FolderPermissions
             Try
                 lblMessage.Visible = False
 
-                Dim _fixer As New ReportServerURI
+                Dim rsURI As New ReportServerURI
 
 
                 Dim rs2005 As New ReportingService2005.ReportingServiceSoapClient
 
-                rs2005.Url = _fixer.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008").ToString
+                rs2005.Url = rsURI.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008").ToString
 
                 ' Without a domain, the two-argument credential is used.
                 If Session("Domain") = "" Then
@@ -214,24 +213,23 @@ Partial Public Class FolderPermissions
             Dim objItems As ReportingService2005.CatalogItem()
 
             Dim rs2005 As New ReportingService2005.ReportingServiceSoapClient
-            Dim _fixer As New ReportServerURI
+            Dim rsURI As New ReportServerURI
 
 
-            rs2005.Url = _fixer.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008").ToString
+            rs2005.Url = rsURI.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008").ToString
 
             If Session("Domain") = "" Then
                 rs2005.Credentials = New Net.NetworkCredential(CType(Session("Username"), String), CType(Session("Password"), String))
             Else
                 rs2005.Credentials = New Net.NetworkCredential(CType(Session("Username"), String), CType(Session("Password"), String), CType(Session("Domain"), String))
             End If
-            Dim objCol As New ArrayList
 
 
             ' Not recursive: only direct children are shown, which matches the confirm text that
             ' sub folders are not affected.
-            objItems = rs2005.ListChildren(cmbFolder.SelectedValue.ToString, False)
+            objItems = rs2005.ListChildren(cmbFolder.SelectedValue, False)
 
-            BuildReportIndex(objItems, CType(Session("ServerId"), Integer), cmbFolder.SelectedValue.ToString)
+            BuildReportIndex(objItems, CType(Session("ServerId"), Integer), cmbFolder.SelectedValue)
 
         End If
 
@@ -269,7 +267,7 @@ Partial Public Class FolderPermissions
 
         Dim objPermissions As New ArrayList
 
-        objPermissions = ssrs.GetFolderPermissions(CType(ServerId, Integer), Folder)
+        objPermissions = ssrs.GetFolderPermissions(ServerId, Folder)
 
         ' Hidden items are skipped, and so is every type other than folder, report and linked
         ' report, such as data sources and resources.
@@ -290,7 +288,7 @@ Partial Public Class FolderPermissions
 
                     If objItem.Type = ReportingService2005.ItemTypeEnum.Report Or objItem.Type = ReportingService2005.ItemTypeEnum.LinkedReport Then
                         cellBlank.Text = "<img src='" & Me.TemplateSourceDirectory & "/images/Report.gif'>"
-                        cellFile.Text = objItem.Name.ToString()
+                        cellFile.Text = objItem.Name
 
                         ' A tick shows only when a stored record matches this server, this exact
                         ' path, the type "Report" and has a count above zero. Linked reports are
@@ -324,7 +322,7 @@ Partial Public Class FolderPermissions
 
                     If objItem.Type = ReportingService2005.ItemTypeEnum.Folder Then
                         cellBlank.Text = "<img src='" & Me.TemplateSourceDirectory & "/images/Folder.gif'>"
-                        cellFile.Text = objItem.Name.ToString()
+                        cellFile.Text = objItem.Name
 
                         For Each objPermission As SSRSFolderPermission In objPermissions
                             If ServerId = objPermission.ServerId Then
@@ -370,14 +368,14 @@ Partial Public Class FolderPermissions
 
     Protected Sub btnEditPermissions_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
 
-        Dim strEnumType As String = CType(sender, ImageButton).CommandArgument
+        Dim strCommandArgument As String = CType(sender, ImageButton).CommandArgument
 
         mvPermissions.ActiveViewIndex = 1
 
-        lblItemType.Text = strEnumType.Split("|"c)(2)
-        lblItemPath.Text = strEnumType.Split("|"c)(1)
+        lblItemType.Text = strCommandArgument.Split("|"c)(2)
+        lblItemPath.Text = strCommandArgument.Split("|"c)(1)
 
-        PopulateReportGrid(CType(strEnumType.Split("|"c)(0), Integer), strEnumType.Split("|"c)(1), strEnumType.Split("|"c)(2))
+        PopulateReportGrid(CType(strCommandArgument.Split("|"c)(0), Integer), strCommandArgument.Split("|"c)(1), strCommandArgument.Split("|"c)(2))
 
     End Sub
 
@@ -457,7 +455,7 @@ Partial Public Class FolderPermissions
 
         Dim ssrs As New SSRSController
 
-        ssrs.DeleteFolderPermissions(CType(Session("ServerId"), Integer), cmbFolder.SelectedValue.ToString)
+        ssrs.DeleteFolderPermissions(CType(Session("ServerId"), Integer), cmbFolder.SelectedValue)
 
         ' Cleared for the same reason as in ChangeReportServer: the rows built in Page_Load still
         ' show the permissions from before the delete.
@@ -471,8 +469,6 @@ Partial Public Class FolderPermissions
     Protected Sub PopulateReportGrid(ByVal ServerId As Integer, ByVal ItemPath As String, ByVal EnumType As String)
 
         Dim rc As New DotNetNuke.Security.Roles.RoleController
-
-        Dim arrFolderRoles As New ArrayList
 
         Dim arrRoles As New ArrayList(rc.GetRoles(PortalId, Function(r) True))
 

@@ -417,16 +417,16 @@ Partial Class ModuleSettings
             objModules.UpdateModuleSetting(ModuleId, "showprint", chkShowPrint.Checked.ToString())
             objModules.UpdateModuleSetting(ModuleId, "showrefresh", chkShowRefresh.Checked.ToString())
             objModules.UpdateModuleSetting(ModuleId, "showzoom", chkShowZoom.Checked.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "height", txtHeight.Text.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "width", txtWidth.Text.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "filter", txtFilter.Text.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "filterinclude", cmbFilterInclude.SelectedValue.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "pagetitle", txtPageTitle.Text.ToString())
+            objModules.UpdateModuleSetting(ModuleId, "height", txtHeight.Text)
+            objModules.UpdateModuleSetting(ModuleId, "width", txtWidth.Text)
+            objModules.UpdateModuleSetting(ModuleId, "filter", txtFilter.Text)
+            objModules.UpdateModuleSetting(ModuleId, "filterinclude", cmbFilterInclude.SelectedValue)
+            objModules.UpdateModuleSetting(ModuleId, "pagetitle", txtPageTitle.Text)
 
-            objModules.UpdateModuleSetting(ModuleId, "asyncpostbacktimeout", txtAsyncPostbackTimeout.Text.ToString())
+            objModules.UpdateModuleSetting(ModuleId, "asyncpostbacktimeout", txtAsyncPostbackTimeout.Text)
 
-            objModules.UpdateModuleSetting(ModuleId, "zoommode", cmbZoomMode.SelectedValue.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "zoompercent", txtZoomPercent.Text.ToString())
+            objModules.UpdateModuleSetting(ModuleId, "zoommode", cmbZoomMode.SelectedValue)
+            objModules.UpdateModuleSetting(ModuleId, "zoompercent", txtZoomPercent.Text)
 
             objModules.UpdateModuleSetting(ModuleId, "allowpassuserinfo", chkAllowPassUserInfo.Checked.ToString())
             objModules.UpdateModuleSetting(ModuleId, "disablequerystring", chkDisableQuerystring.Checked.ToString())
@@ -440,19 +440,19 @@ Partial Class ModuleSettings
 
             objModules.UpdateModuleSetting(ModuleId, "showdocumentmapbutton", chkShowDocumentMapButton.Checked.ToString())
             objModules.UpdateModuleSetting(ModuleId, "documentmapcollapsed", chkDocumentMapCollapsed.Checked.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "documentmapwidth", txtDocumentMapWidth.Text.ToString())
+            objModules.UpdateModuleSetting(ModuleId, "documentmapwidth", txtDocumentMapWidth.Text)
 
             objModules.UpdateModuleSetting(ModuleId, "forcemodulereportpermissions", chkForceModuleReportPermissions.Checked.ToString())
 
             objModules.UpdateModuleSetting(ModuleId, "autoexport", chkAutoExport.Checked.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "exportformat", cmbExportFormat.SelectedValue.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "exportfilename", txtExportFileName.Text.ToString())
+            objModules.UpdateModuleSetting(ModuleId, "exportformat", cmbExportFormat.SelectedValue)
+            objModules.UpdateModuleSetting(ModuleId, "exportfilename", txtExportFileName.Text)
 
             objModules.UpdateModuleSetting(ModuleId, "newwindow", chkNewWindow.Checked.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "newwindowwidth", txtNewWindowWidth.Text.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "newwindowheight", txtNewWindowHeight.Text.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "newwindowtop", txtNewWindowTop.Text.ToString())
-            objModules.UpdateModuleSetting(ModuleId, "newwindowleft", txtNewWindowLeft.Text.ToString())
+            objModules.UpdateModuleSetting(ModuleId, "newwindowwidth", txtNewWindowWidth.Text)
+            objModules.UpdateModuleSetting(ModuleId, "newwindowheight", txtNewWindowHeight.Text)
+            objModules.UpdateModuleSetting(ModuleId, "newwindowtop", txtNewWindowTop.Text)
+            objModules.UpdateModuleSetting(ModuleId, "newwindowleft", txtNewWindowLeft.Text)
             objModules.UpdateModuleSetting(ModuleId, "newwindowdisplaylocationbar", chkNewWindowDisplayLocationBar.Checked.ToString())
             objModules.UpdateModuleSetting(ModuleId, "newwindowdisplaystatusbar", chkNewWindowDisplayStatusBar.Checked.ToString())
             objModules.UpdateModuleSetting(ModuleId, "newwindowdisplaymenubar", chkNewWindowDisplayMenuBar.Checked.ToString())
@@ -537,9 +537,9 @@ Partial Class ModuleSettings
                 lblMessage.Visible = False
                 ' set up the service
 
-                Dim report As New ReportServerURI
+                Dim rsURI As New ReportServerURI
                 Dim rs2005service As New ReportingService2005.ReportingServiceSoapClient
-                rs2005service.Url = (report.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008")).ToString()
+                rs2005service.Url = (rsURI.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008")).ToString()
 
                 ' With no domain, the two-argument credential is used. A missing domain also
                 ' compares equal to "".
@@ -610,8 +610,8 @@ Partial Class ModuleSettings
 
                     ' Get a list of reports based on the folder name
                     Dim rs2005service As New ReportingService2005.ReportingServiceSoapClient
-                    Dim report As New ReportServerURI
-                    rs2005service.Url = (report.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008")).ToString()
+                    Dim rsURI As New ReportServerURI
+                    rs2005service.Url = (rsURI.GetReportService(New Uri(CType(Session("ServerURL"), String)), "RS2008")).ToString()
 
                     If Session("Domain") = "" Then
                         rs2005service.Credentials = New System.Net.NetworkCredential(CStr(Session("Username")), CStr(Session("Password")))
@@ -625,7 +625,7 @@ Partial Class ModuleSettings
                     ' folder appear. An error from the report service is shown in the module.
                     Dim items As ReportingService2005.CatalogItem()
                     Try
-                        items = rs2005service.ListChildren(cmbFolder.SelectedValue.ToString(), False)
+                        items = rs2005service.ListChildren(cmbFolder.SelectedValue, False)
                     Catch exc As Exception
                         Exceptions.ProcessModuleLoadException(Me, exc)
                         Return
@@ -726,7 +726,7 @@ Partial Class ModuleSettings
 
                 ' The link is the page URL with "?NoExport=True" appended, which is the
                 ' parameter the message names for reaching the page without the export.
-                lblExportWarning.Text = "Please note, you have selected to auto export the selected report, when browsing to the page that contains the module, the user will receive the report in whatever export format is chosen. The only way you will be able to edit the page is pass the parameter NoExport=True to the page that contains the module.  For convenience, that URL is recorded here, please make note of it: " & NavManager.NavigateURL(TabId).ToString & "?NoExport=True"
+                lblExportWarning.Text = "Please note, you have selected to auto export the selected report, when browsing to the page that contains the module, the user will receive the report in whatever export format is chosen. The only way you will be able to edit the page is pass the parameter NoExport=True to the page that contains the module.  For convenience, that URL is recorded here, please make note of it: " & NavManager.NavigateURL(TabId) & "?NoExport=True"
                 lblExportWarning.Visible = True
                 rowExportWarning.Visible = True
             Else
@@ -905,8 +905,8 @@ Partial Class ModuleSettings
                 ' no items)
 
                 ' Get the text box values from the Footer and insert a new item
-                Dim parmName As String = Convert.ToString(CType(e.Item.FindControl("txtParmName"), TextBox).Text)
-                Dim parmValue As String = Convert.ToString(CType(e.Item.FindControl("txtParmValue"), TextBox).Text)
+                Dim parmName As String = CType(e.Item.FindControl("txtParmName"), TextBox).Text
+                Dim parmValue As String = CType(e.Item.FindControl("txtParmValue"), TextBox).Text
 
                 ' Call the data handling components InsertParmItem method to do the work of
                 ' inserting the new item
@@ -934,8 +934,8 @@ Partial Class ModuleSettings
 
         ' Get the ID of the item to be updated along with the new item values
         Dim parmID As Integer = Convert.ToInt32(dgParms.DataKeys(e.Item.ItemIndex))
-        Dim parmName As String = Convert.ToString(CType(e.Item.FindControl("txtEditParmName"), TextBox).Text)
-        Dim parmValue As String = Convert.ToString(CType(e.Item.FindControl("txtEditParmValue"), TextBox).Text)
+        Dim parmName As String = CType(e.Item.FindControl("txtEditParmName"), TextBox).Text
+        Dim parmValue As String = CType(e.Item.FindControl("txtEditParmValue"), TextBox).Text
 
 
         ' Call the data handling components UpdateParmItem method to do the work of

@@ -89,11 +89,11 @@ Partial Public Class ServerAdmin
                 End If
 
                 Dim rsInfo As New SSRSInfo
-                rsInfo.Domain = CType(e.Item.FindControl("txtDomain"), TextBox).Text.ToString
+                rsInfo.Domain = CType(e.Item.FindControl("txtDomain"), TextBox).Text
                 rsInfo.Password = Crypto.Encrypt(strPassword, RSCommon.AppServerPasswordKey)
-                rsInfo.UserName = CType(e.Item.FindControl("txtUsername"), TextBox).Text.ToString
-                rsInfo.ServerURL = CType(e.Item.FindControl("txtServerURL"), TextBox).Text.ToString
-                rsInfo.ServerVersion = CType(e.Item.FindControl("cmbServerVersion"), DropDownList).SelectedValue.ToString
+                rsInfo.UserName = CType(e.Item.FindControl("txtUsername"), TextBox).Text
+                rsInfo.ServerURL = CType(e.Item.FindControl("txtServerURL"), TextBox).Text
+                rsInfo.ServerVersion = CType(e.Item.FindControl("cmbServerVersion"), DropDownList).SelectedValue
 
                 ' Only these version codes are tested against a live server. RS2005 and RSAZURE
                 ' get the deprecation message, and any other value leaves the label unchanged.
@@ -115,7 +115,7 @@ Partial Public Class ServerAdmin
             End Try
         ElseIf e.CommandName = "AddServer" Then
             ' An empty server URL skips the insert without showing any message.
-            If CType(e.Item.FindControl("txtServerURL"), TextBox).Text.ToString <> "" Then
+            If CType(e.Item.FindControl("txtServerURL"), TextBox).Text <> "" Then
                 PerformInsertOrUpdate("Insert", e)
             End If
 
@@ -139,7 +139,6 @@ Partial Public Class ServerAdmin
             rs2008.Credentials = New System.Net.NetworkCredential(rsInfo.UserName, rsInfo.Password, rsInfo.Domain)
         End If
 
-        Dim arrFolders As New ArrayList
         rs2008.ListChildren("/", True)
 
     End Sub
@@ -170,11 +169,11 @@ Partial Public Class ServerAdmin
         Dim strServerVersion As String
 
         Try
-            strServerURL = Convert.ToString(CType(e.Item.FindControl("txtServerURL"), TextBox).Text)
-            strUsername = Convert.ToString(CType(e.Item.FindControl("txtUsername"), TextBox).Text)
-            strPassword = Convert.ToString(CType(e.Item.FindControl("txtPassword"), TextBox).Text.ToString)
-            strDomain = Convert.ToString(CType(e.Item.FindControl("txtDomain"), TextBox).Text)
-            strServerVersion = Convert.ToString(CType(e.Item.FindControl("cmbServerVersion"), DropDownList).SelectedValue.ToString)
+            strServerURL = CType(e.Item.FindControl("txtServerURL"), TextBox).Text
+            strUsername = CType(e.Item.FindControl("txtUsername"), TextBox).Text
+            strPassword = CType(e.Item.FindControl("txtPassword"), TextBox).Text
+            strDomain = CType(e.Item.FindControl("txtDomain"), TextBox).Text
+            strServerVersion = CType(e.Item.FindControl("cmbServerVersion"), DropDownList).SelectedValue
 
             ' Any mode other than "Insert" reads the row key, so it must come from a grid row, not
             ' from the footer.
