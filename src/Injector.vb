@@ -24,12 +24,12 @@ Public Class Injector
         Dim buildVersion As Integer = Nothing
         Dim revisionVersion As Integer = Nothing
 
-        Dim getAssembly As Boolean = Injector.TryGetFrameworkVersion(version, minorVersion, revisionVersion, buildVersion)
+        Dim versionFound As Boolean = Injector.TryGetFrameworkVersion(version, minorVersion, revisionVersion, buildVersion)
 
         Dim bUseSystem As Boolean = False
         Dim bSkipUI As Boolean = False
 
-        If (getAssembly) Then
+        If (versionFound) Then
 
             Select Case version
                 Case 4
@@ -212,14 +212,14 @@ Public Class Injector
        ByRef buildNumber As Integer _
      ) As Boolean
 
-        Dim _DotNetNuke_Version As Version = _
+        Dim dnnVersion As Version = _
            [Assembly].GetAssembly(GetType(DotNetNuke.Common.Globals)).GetName().Version
 
-        If (_DotNetNuke_Version IsNot Nothing) Then
-            version = _DotNetNuke_Version.Major
-            minorVersion = _DotNetNuke_Version.Minor
-            buildNumber = _DotNetNuke_Version.Build
-            revision = _DotNetNuke_Version.Revision
+        If (dnnVersion IsNot Nothing) Then
+            version = dnnVersion.Major
+            minorVersion = dnnVersion.Minor
+            buildNumber = dnnVersion.Build
+            revision = dnnVersion.Revision
             Return True
         Else
             version = 0

@@ -25,13 +25,6 @@ Public Class MyTokens
         Dim tokenizeMethod As MethodInfo = Nothing
         Dim bDebug As Boolean = forceDebug
 
-        If Not bDebug Then
-            Try
-                bDebug = False
-            Catch
-            End Try
-        End If
-
         SyncLock GetType(TokenReplace)
             If HttpRuntime.Cache.Get(cacheKeyHasTokens) Is Nothing Then
 

@@ -1021,7 +1021,7 @@ Partial Public Class ReportingService2005
         ''' <summary>
         ''' Backs the ID property and is written under the ID element name.
         ''' </summary>
-        Private _id2 As String
+        Private _id As String
         
         Private _name As String
         
@@ -1073,10 +1073,10 @@ Partial Public Class ReportingService2005
         
         Public Property ID() As String
             Get
-                Return Me._id2
+                Return Me._id
             End Get
             Set
-                Me._id2 = value
+                Me._id = value
             End Set
         End Property
         
@@ -1258,18 +1258,18 @@ Partial Public Class ReportingService2005
         ''' </summary>
         Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
             ' obj must be a CatalogItem: any other type fails this cast with InvalidCastException,
-            ' and Nothing passes the cast but throws NullReferenceException when temp.Type is read
+            ' and Nothing passes the cast but throws NullReferenceException when other.Type is read
             ' below.
-            Dim temp = CType(obj,CatalogItem)
+            Dim other = CType(obj,CatalogItem)
             ' Declared as String but given Integer literals; Option Strict Off converts them
             ' implicitly, so the ranks become "0", "1" and "2" and are later compared as text.
             Dim TypeThis As String
             Dim TypeOther As String
-            If temp.Type = ItemTypeEnum.Folder Then
+            If other.Type = ItemTypeEnum.Folder Then
                 TypeOther = 0
-            ElseIf temp.Type = ItemTypeEnum.LinkedReport Then
+            ElseIf other.Type = ItemTypeEnum.LinkedReport Then
                 TypeOther = 1
-            ElseIf temp.Type = ItemTypeEnum.Report Then
+            ElseIf other.Type = ItemTypeEnum.Report Then
                 TypeOther = 1
             Else
                 ' Every ItemTypeEnum value other than the three tested lands here, so all
@@ -1296,14 +1296,14 @@ Partial Public Class ReportingService2005
             ' characters differ, the result is positive, and the folder sorts first despite its
             ' later name. Two reports "Beta" and "Alpha" share the digit and separator, so the
             ' names decide and the result is positive, putting Alpha first.
-            Dim temp2 = (TypeThis & Localization.StringTable.Text346() & Name).CompareTo(TypeOther & Localization.StringTable.Text346() & temp.Name)
-            If (temp2 = 0) Then
-                temp2 = (TypeThis & Localization.StringTable.Text346() & Name).CompareTo(TypeOther & Localization.StringTable.Text346() & temp.Name)
+            Dim result = (TypeThis & Localization.StringTable.Text346() & Name).CompareTo(TypeOther & Localization.StringTable.Text346() & other.Name)
+            If (result = 0) Then
+                result = (TypeThis & Localization.StringTable.Text346() & Name).CompareTo(TypeOther & Localization.StringTable.Text346() & other.Name)
             End If
             ' Negative puts this item first, positive puts it after, 0 means equal keys; a report
             ' and a linked report with the same name return 0, and Array.Sort does not keep their
             ' original order.
-            Return temp2
+            Return result
         End Function
     End Class
     

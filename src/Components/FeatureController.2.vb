@@ -86,11 +86,11 @@ Public Class FeatureController
         ' PortalID access below throws.
         Dim objModule As ModuleInfo = objModules.GetModule(ModuleID, TabId)
 
-        Dim obj As New SSRSController
+        Dim objSSRSController As New SSRSController
         ' Servers belong to the portal rather than the module, so every server of the portal is
         ' exported with each module.
-        Dim arrSSRSServers As ArrayList = obj.GetServers(objModule.PortalID)
-        Dim arrSSRSParameters As ArrayList = obj.GetParametersList(ModuleID)
+        Dim arrSSRSServers As ArrayList = objSSRSController.GetServers(objModule.PortalID)
+        Dim arrSSRSParameters As ArrayList = objSSRSController.GetParametersList(ModuleID)
 
         sbXML.Append("<SSRS>")
 
@@ -346,9 +346,9 @@ Public Class FeatureController
                     Dim blnFound As Boolean = False
                     ' arrSSRSServers is not refreshed after each add. Two entries in the XML with
                     ' the same URL are therefore both added.
-                    For Each objMyServers As SSRSInfo In arrSSRSServers
+                    For Each objMyServer As SSRSInfo In arrSSRSServers
                         'Check to see if this server is already configured for the module
-                        If objMyServers.ServerURL = objServerNode.SelectSingleNode("ServerURL").InnerText Then
+                        If objMyServer.ServerURL = objServerNode.SelectSingleNode("ServerURL").InnerText Then
                             blnFound = True
                         End If
                     Next
