@@ -29,11 +29,11 @@ Public Class ServerAdmin
     ''' the new layout takes effect on this bind.
     ''' </summary>
     Public Sub BindData()
-        Dim c As New SSRSController
-        Dim ds As ArrayList
-        ds = c.GetServers(PortalId)
+        Dim objSSRSController As New SSRSController
+        Dim arrServers As ArrayList
+        arrServers = objSSRSController.GetServers(PortalId)
 
-        dgServers.DataSource = ds
+        dgServers.DataSource = arrServers
         dgServers.DataBind()
     End Sub
 
@@ -44,9 +44,9 @@ Public Class ServerAdmin
     End Sub
 
     Protected Sub dgServers_DeleteCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgServers.DeleteCommand
-        Dim c As New SSRSController()
+        Dim objSSRSController As New SSRSController()
         ' The server id is the clicked row's entry in DataKeys, looked up by its item index.
-        c.DeleteServer(Convert.ToInt32(dgServers.DataKeys(e.Item.ItemIndex)))
+        objSSRSController.DeleteServer(Convert.ToInt32(dgServers.DataKeys(e.Item.ItemIndex)))
         BindData()
     End Sub
 
@@ -63,31 +63,31 @@ Public Class ServerAdmin
             #Region " Test 2008 Service "
 
             Try
-                Dim c As New TextBox
-                c = CType(e.Item.FindControl("edPassword"), TextBox)
+                Dim txtPassword As New TextBox
+                txtPassword = CType(e.Item.FindControl("edPassword"), TextBox)
 
-                Dim pw As String
+                Dim strPassword As String
 
                 ' The password is a non-empty typed one while a row is in edit mode, the footer's
                 ' typed one (even if empty) for a new server, and otherwise the stored one for the
                 ' row's key. Example: testing an edited row with the password box left blank falls
                 ' through to the stored password.
-                If dgServers.EditItemIndex > -1 AndAlso c.Text <> "" Then
-                    pw = c.Text
-                    c.Attributes.Add("edPassword", c.Text)
+                If dgServers.EditItemIndex > -1 AndAlso txtPassword.Text <> "" Then
+                    strPassword = txtPassword.Text
+                    txtPassword.Attributes.Add("edPassword", txtPassword.Text)
                 ElseIf e.Item.ItemType = ListItemType.Footer Then
-                    pw = c.Text
+                    strPassword = txtPassword.Text
                 Else
-                    pw = GetPassword(Convert.ToInt32(dgServers.DataKeys(e.Item.ItemIndex)))
+                    strPassword = GetPassword(Convert.ToInt32(dgServers.DataKeys(e.Item.ItemIndex)))
                 End If
 
                 Dim rsInfo As New SSRSInfo
 
-                rsInfo.Domain = CType(e.Item.FindControl("edDomain"), TextBox).Text.ToString
-                rsInfo.Password = Global.Licensing.Utilities.CryptoHelper.EncryptTripleDes(pw, RSCommon.AppServerPasswordKey)
-                rsInfo.UserName = CType(e.Item.FindControl("edUserName"), TextBox).Text.ToString
-                rsInfo.ServerURL = CType(e.Item.FindControl("edServerURL"), TextBox).Text.ToString
-                rsInfo.ServerVersion = CType(e.Item.FindControl("ddVersion"), DropDownList).SelectedValue.ToString
+                rsInfo.Domain = CType(e.Item.FindControl("edDomain"), TextBox).Text
+                rsInfo.Password = Global.Licensing.Utilities.CryptoHelper.EncryptTripleDes(strPassword, RSCommon.AppServerPasswordKey)
+                rsInfo.UserName = CType(e.Item.FindControl("edUserName"), TextBox).Text
+                rsInfo.ServerURL = CType(e.Item.FindControl("edServerURL"), TextBox).Text
+                rsInfo.ServerVersion = CType(e.Item.FindControl("ddVersion"), DropDownList).SelectedValue
 
                 ' Either value counts as no version chosen, so no test runs and the localized
                 ' SelectVersion message is shown in red.
@@ -113,7 +113,7 @@ Public Class ServerAdmin
             #End Region
         ElseIf e.CommandName = "insert" Then
             ' An empty server URL silently skips the insert.
-            If CType(e.Item.FindControl("edServerURL"), TextBox).Text.ToString <> "" Then
+            If CType(e.Item.FindControl("edServerURL"), TextBox).Text <> "" Then
                 PerformInsertOrUpdate("INSERT", e)
             End If
         End If
@@ -125,11 +125,11 @@ Public Class ServerAdmin
     ''' </summary>
     Private Function GetPassword(ByVal id As Integer) As String
 
-        Dim c As New SSRSController
-        Dim ds As ArrayList
-        ds = c.GetServers(PortalId)
+        Dim objSSRSController As New SSRSController
+        Dim arrServers As ArrayList
+        arrServers = objSSRSController.GetServers(PortalId)
 
-        For Each s As SSRSInfo In ds
+        For Each s As SSRSInfo In arrServers
             If s.ServerId = id Then Return s.Password
         Next
 
@@ -143,11 +143,11 @@ Public Class ServerAdmin
     ''' and any error propagates to the caller.
     ''' </summary>
     Protected Sub Test2008(ByVal rsInfo As SSRSInfo)
-        Dim secureURI As ReportServerURI = New ReportServerURI
+        Dim rsURI As ReportServerURI = New ReportServerURI
 
         Dim rs As New ReportingService2005.ReportingServiceSoapClient
 
-        rs.Url = secureURI.GetReportService(New Uri(rsInfo.ServerURL), "URI").ToString
+        rs.Url = rsURI.GetReportService(New Uri(rsInfo.ServerURL), "URI").ToString
 
         If rsInfo.Domain = "" Then
             rs.Credentials = New NetworkCredential(rsInfo.UserName, rsInfo.Password)
@@ -178,11 +178,11 @@ Public Class ServerAdmin
     Protected Sub PerformInsertOrUpdate(ByVal Mode As String, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs)
         Try
             Dim serverid As Integer = 0, serverurl As String, serverversion As String, username As String, password As String, domain As String
-            serverurl = Convert.ToString(CType(e.Item.FindControl("edServerURL"), TextBox).Text)
-            username = Convert.ToString(CType(e.Item.FindControl("edUserName"), TextBox).Text)
-            password = Convert.ToString(CType(e.Item.FindControl("edPassword"), TextBox).Text.ToString)
-            domain = Convert.ToString(CType(e.Item.FindControl("edDomain"), TextBox).Text)
-            serverversion = Convert.ToString(CType(e.Item.FindControl("ddVersion"), DropDownList).SelectedValue.ToString)
+            serverurl = CType(e.Item.FindControl("edServerURL"), TextBox).Text
+            username = CType(e.Item.FindControl("edUserName"), TextBox).Text
+            password = CType(e.Item.FindControl("edPassword"), TextBox).Text
+            domain = CType(e.Item.FindControl("edDomain"), TextBox).Text
+            serverversion = CType(e.Item.FindControl("ddVersion"), DropDownList).SelectedValue
 
             ' For INSERT the id stays 0. For updates the id comes from DataKeys, and a blank
             ' password box keeps the stored password instead of clearing it.
@@ -193,19 +193,19 @@ Public Class ServerAdmin
                 End If
             End If
 
-            Dim rsc As New SSRSController
-            Dim r As New SSRSInfo
-            r.PortalId = PortalId
-            r.ServerURL = serverurl
-            r.UserName = username
+            Dim objSSRSController As New SSRSController
+            Dim rsInfo As New SSRSInfo
+            rsInfo.PortalId = PortalId
+            rsInfo.ServerURL = serverurl
+            rsInfo.UserName = username
             ' The password goes through EncryptTripleDes with RSCommon.AppServerPasswordKey before
             ' being handed to the controller.
-            r.Password = Global.Licensing.Utilities.CryptoHelper.EncryptTripleDes(password, RSCommon.AppServerPasswordKey)
-            r.ServerId = serverid
-            r.ServerVersion = serverversion
-            r.Domain = domain
+            rsInfo.Password = Global.Licensing.Utilities.CryptoHelper.EncryptTripleDes(password, RSCommon.AppServerPasswordKey)
+            rsInfo.ServerId = serverid
+            rsInfo.ServerVersion = serverversion
+            rsInfo.Domain = domain
 
-            rsc.UpdateServer(r)
+            objSSRSController.UpdateServer(rsInfo)
 
             lblMessage.Text = ""
             lblMessage.Visible = False
