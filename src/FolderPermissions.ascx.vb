@@ -313,11 +313,11 @@ Partial Public Class FolderPermissions
     ''' </summary>
     Protected Sub btnEditPermissions_Click(ByVal sender As Object, ByVal e As ImageClickEventArgs)
         Dim ib As ImageButton = CType(sender, ImageButton)
-        Dim str As String = ib.CommandArgument
+        Dim strCommandArgument As String = ib.CommandArgument
         mvPermissions.ActiveViewIndex = 1
-        lblItemType.Text = str.Split("|"c)(2)
-        lblItemPath.Text = str.Split("|"c)(1)
-        PopulateReportGrid(CInt(str.Split("|"c)(0)), str.Split("|"c)(1), str.Split("|"c)(2))
+        lblItemType.Text = strCommandArgument.Split("|"c)(2)
+        lblItemPath.Text = strCommandArgument.Split("|"c)(1)
+        PopulateReportGrid(CInt(strCommandArgument.Split("|"c)(0)), strCommandArgument.Split("|"c)(1), strCommandArgument.Split("|"c)(2))
     End Sub
     ''' <summary>
     ''' Leaves the page by redirecting to the current tab's URL, which the navigation manager builds

@@ -1337,9 +1337,9 @@ Partial Class View
     Private Sub ProcessListComparison(ByVal reportItems() As ReportingService2005.CatalogItem)
         Dim passedReportItems As ArrayList = New ArrayList
         'Load each CatalogItem to an ArrayList so we can sort them
-        Dim resultCounter As ReportingService2005.CatalogItem
-        For Each resultCounter In reportItems
-            passedReportItems.Add(resultCounter)
+        Dim catalogItem As ReportingService2005.CatalogItem
+        For Each catalogItem In reportItems
+            passedReportItems.Add(catalogItem)
         Next
 
         passedReportItems.Sort()
@@ -1350,14 +1350,14 @@ Partial Class View
             Dim userPermissions As ArrayList = objSSRSController.GetUserItemPermissions(CInt(SessionValue(StringTable.Text430()).ToString))
 
             'Write our sorted items
-            For Each resultCounter In passedReportItems
+            For Each catalogItem In passedReportItems
 
                 'Determine Item type.. we support Folders and Reports
-                If Not resultCounter.Hidden AndAlso (resultCounter.Type = ReportingService2005.ItemTypeEnum.Folder Or resultCounter.Type = ReportingService2005.ItemTypeEnum.LinkedReport Or resultCounter.Type = ReportingService2005.ItemTypeEnum.Report) Then
+                If Not catalogItem.Hidden AndAlso (catalogItem.Type = ReportingService2005.ItemTypeEnum.Folder Or catalogItem.Type = ReportingService2005.ItemTypeEnum.LinkedReport Or catalogItem.Type = ReportingService2005.ItemTypeEnum.Report) Then
                     Dim strItemType As String = StringTable.Text2()
-                    If (resultCounter.Type = ReportingService2005.ItemTypeEnum.Report Or resultCounter.Type = ReportingService2005.ItemTypeEnum.LinkedReport) Then
+                    If (catalogItem.Type = ReportingService2005.ItemTypeEnum.Report Or catalogItem.Type = ReportingService2005.ItemTypeEnum.LinkedReport) Then
                         strItemType = StringTable.Text79()
-                    ElseIf resultCounter.Type = ReportingService2005.ItemTypeEnum.Folder Then
+                    ElseIf catalogItem.Type = ReportingService2005.ItemTypeEnum.Folder Then
                         strItemType = StringTable.Text32()
                     End If
 
@@ -1366,8 +1366,8 @@ Partial Class View
                     ' If a regex is entered filter the lists
                     If _reportFilter <> StringTable.Text2() Then
                         _reportFilter = TokenizeString(_reportFilter)
-                        If Regex.Match(resultCounter.Name, _reportFilter).Success And _ReportFilterInclude Or
-                            Not Regex.Match(resultCounter.Name, _reportFilter).Success And Not _ReportFilterInclude Then
+                        If Regex.Match(catalogItem.Name, _reportFilter).Success And _ReportFilterInclude Or
+                            Not Regex.Match(catalogItem.Name, _reportFilter).Success And Not _ReportFilterInclude Then
 
                             isTrue = True
                         End If
@@ -1382,9 +1382,9 @@ Partial Class View
 
                         For Each userPermission As SSRSUserItemPermission In userPermissions
                             'Load item only if used is good
-                            If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso resultCounter.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType Then
+                            If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso catalogItem.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType Then
                                 itemPermissionExists = True
-                                If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso resultCounter.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType AndAlso Me.UserId = userPermission.UserId Then
+                                If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso catalogItem.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType AndAlso Me.UserId = userPermission.UserId Then
                                     itemPermissionCurrentUser = True
                                 End If
                             End If
@@ -1412,11 +1412,11 @@ Partial Class View
 
                         imageCell.Text = StringTable.Text77() & TemplateSourceDirectory & StringTable.Text514() & strItemType & StringTable.Text515()
                         Dim objNavigationManager As INavigationManager = Me.DependencyProvider.GetRequiredService(Of INavigationManager)()
-                        nameCell.Text = StringTable.Text516() & objNavigationManager.NavigateURL(TabId, String.Empty, StringTable.Text517() & resultCounter.Path, StringTable.Text518() & strItemType) & StringTable.Text519() & resultCounter.Name.ToString & StringTable.Text520()
+                        nameCell.Text = StringTable.Text516() & objNavigationManager.NavigateURL(TabId, String.Empty, StringTable.Text517() & catalogItem.Path, StringTable.Text518() & strItemType) & StringTable.Text519() & catalogItem.Name.ToString & StringTable.Text520()
 
                         ' description cell processing here
-                        If resultCounter.Description IsNot Nothing Then
-                            urlCell.Text = resultCounter.Description.ToString
+                        If catalogItem.Description IsNot Nothing Then
+                            urlCell.Text = catalogItem.Description.ToString
                         Else
                             urlCell.Text = StringTable.Text2()
                         End If
@@ -1437,24 +1437,24 @@ Partial Class View
     Private Sub ProcessReportDDL(ByVal reportItems() As ReportingService2005.CatalogItem)
 
         Dim passedReportItems As ArrayList = New ArrayList
-        Dim rsDnntController As New SSRSController
-        Dim userPermissions As ArrayList = rsDnntController.GetUserItemPermissions(CInt(SessionValue(StringTable.Text430()).ToString))
+        Dim objSSRSController As New SSRSController
+        Dim userPermissions As ArrayList = objSSRSController.GetUserItemPermissions(CInt(SessionValue(StringTable.Text430()).ToString))
 
         ' Loop each result from the ListChildren response
-        Dim passedReportItemsCounter As ReportingService2005.CatalogItem
-        For Each passedReportItemsCounter In reportItems
+        Dim catalogItem As ReportingService2005.CatalogItem
+        For Each catalogItem In reportItems
 
             ' Reset Process Code
             Dim isTrue As Boolean = False
 
             ' Only allow Reports in this menu
-            If passedReportItemsCounter.Hidden = False And (passedReportItemsCounter.Type = ReportingService2005.ItemTypeEnum.Report Or passedReportItemsCounter.Type = ReportingService2005.ItemTypeEnum.LinkedReport) Then
+            If catalogItem.Hidden = False And (catalogItem.Type = ReportingService2005.ItemTypeEnum.Report Or catalogItem.Type = ReportingService2005.ItemTypeEnum.LinkedReport) Then
 
                 ' If a regex is entered filter the lists
                 If _reportFilter <> StringTable.Text2() Then
                     _reportFilter = TokenizeString(_reportFilter)
-                    If Regex.Match(passedReportItemsCounter.Name, _reportFilter).Success And _ReportFilterInclude Or
-                        Not Regex.Match(passedReportItemsCounter.Name, _reportFilter).Success And Not _ReportFilterInclude Then
+                    If Regex.Match(catalogItem.Name, _reportFilter).Success And _ReportFilterInclude Or
+                        Not Regex.Match(catalogItem.Name, _reportFilter).Success And Not _ReportFilterInclude Then
 
                         isTrue = True
                     End If
@@ -1471,9 +1471,9 @@ Partial Class View
 
                     For Each userPermission As SSRSUserItemPermission In userPermissions
                         'Load item only if used is good
-                        If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso passedReportItemsCounter.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType Then
+                        If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso catalogItem.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType Then
                             itemPermissionExists = True
-                            If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso passedReportItemsCounter.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType AndAlso Me.UserId = userPermission.UserId Then
+                            If CInt(SessionValue(StringTable.Text430()).ToString) = userPermission.ServerId AndAlso catalogItem.Path = userPermission.ItemPath AndAlso strItemType = userPermission.EnumType AndAlso Me.UserId = userPermission.UserId Then
                                 itemPermissionCurrentUser = True
                             End If
                         End If
@@ -1485,7 +1485,7 @@ Partial Class View
                 End If
 
                 If isTrue = True Then
-                    passedReportItems.Add(passedReportItemsCounter)
+                    passedReportItems.Add(catalogItem)
                 End If
             End If
         Next

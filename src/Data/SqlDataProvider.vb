@@ -182,8 +182,7 @@ Namespace Data
         End Sub
 
         Public Overrides Sub DeleteParameter(ByVal ParmId As Integer)
-            Dim str As String = GetFullyQualifiedName("DeleteParams")
-            SqlHelper.ExecuteNonQuery(Me.ConnectionString, str, New Object() {ParmId})
+            SqlHelper.ExecuteNonQuery(Me.ConnectionString, GetFullyQualifiedName("DeleteParams"), New Object() {ParmId})
         End Sub
 
 #End Region
