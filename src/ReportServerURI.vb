@@ -17,7 +17,7 @@ Public Class ReportServerURI
         If isASMX Then
             Dim retVal As String = uriIn.GetLeftPart(UriPartial.Authority)
             For i As Integer = 0 To uriIn.Segments.Length - 2
-                retVal += uriIn.Segments(i).ToString
+                retVal += uriIn.Segments(i)
             Next
             uriOut = New Uri(retVal)
         End If

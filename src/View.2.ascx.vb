@@ -231,7 +231,7 @@ Partial Public Class View
                                If CStr(Settings("width")).Contains("%") Then
                                    ReportViewer1.Width = New Unit(CStr(Settings("width")).Replace("%", ""), UnitType.Percentage)
                                Else
-                                   ReportViewer1.Width = CInt(CStr(Settings("width")))
+                                   ReportViewer1.Width = CInt(Settings("width"))
                                End If
 
                            Else
@@ -239,7 +239,7 @@ Partial Public Class View
                            End If
 
                            If CStr(Settings("height")) <> "" Then
-                               ReportViewer1.Height = CInt(CStr(Settings("height")))
+                               ReportViewer1.Height = CInt(Settings("height"))
                                Height.Value = CStr(Settings("height"))
                            Else
                                ReportViewer1.Height = 400
@@ -270,7 +270,7 @@ Partial Public Class View
                            End If
 
                            If CStr(Settings("zoompercent")) <> "" And CStr(Settings("zoommode")) = "Percent" Then
-                               ReportViewer1.ZoomPercent = CInt(CStr(Settings("zoompercent")))
+                               ReportViewer1.ZoomPercent = CInt(Settings("zoompercent"))
                            End If
 
                            If CStr(Settings("promptareacollapsed")) <> "" Then
@@ -306,7 +306,7 @@ Partial Public Class View
                                If CStr(Settings("documentmapwidth")).Contains("%") Then
                                    ReportViewer1.DocumentMapWidth = New Unit(CStr(Settings("documentmapwidth")).Replace("%", ""), UnitType.Percentage)
                                Else
-                                   ReportViewer1.DocumentMapWidth = CInt(CStr(Settings("documentmapwidth")))
+                                   ReportViewer1.DocumentMapWidth = CInt(Settings("documentmapwidth"))
                                End If
 
                            Else
