@@ -734,6 +734,10 @@ Partial Public Class View
                ReportName = ProcessExportReportName(ReportName)
                Response.AddHeader("Content-disposition", "filename=" & ReportName & fileExtension)
                Response.BinaryWrite(bytes)
+               ' Sent and closed to further output first, so no page markup can follow the file
+               ' even where the end of the response does not stop the page.
+               Response.Flush()
+               Response.SuppressContent = True
                Response.End()
            Catch ex As Exception
            End Try
