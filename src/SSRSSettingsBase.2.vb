@@ -1,5 +1,0 @@
-Imports DotNetNuke.Entities.Modules
-
-Public Class SSRSSettingsBase
-	Inherits ModuleSettingsBase
-End Class
