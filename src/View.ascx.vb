@@ -887,15 +887,15 @@ Partial Class View
 
         Dim reportPath As String = _ExportFileName
         Dim tokenReportName As List(Of String) = New List(Of String)
-        Dim patternCorrect As String = StringTable.Text459()
-        Dim matches As MatchCollection = Regex.Matches(_ExportFileName, patternCorrect)
+        Dim pattern As String = StringTable.Text459()
+        Dim matches As MatchCollection = Regex.Matches(_ExportFileName, pattern)
 
         For Each match As Match In matches
-            Dim getcurrent As String = match.Groups(1).Value
-            If getcurrent.Contains(StringTable.Text460()) Then
-                tokenReportName.Add(StringTable.Text460() & getcurrent & StringTable.Text461())
+            Dim tokenText As String = match.Groups(1).Value
+            If tokenText.Contains(StringTable.Text460()) Then
+                tokenReportName.Add(StringTable.Text460() & tokenText & StringTable.Text461())
             Else
-                tokenReportName.Add(StringTable.Text460() & getcurrent)
+                tokenReportName.Add(StringTable.Text460() & tokenText)
             End If
         Next match
 
@@ -909,10 +909,10 @@ Partial Class View
                     reportPath = reportPath.Replace(tokenName, Session(tokenName.Replace(StringTable.Text463(), StringTable.Text2()).Replace(StringTable.Text464(), StringTable.Text2())).ToString)
                 ElseIf tokenName.Contains(StringTable.Text465()) And tokenName.Contains(StringTable.Text460()) And tokenName.Contains(StringTable.Text461()) Then
                     Try
-                        Dim stringResolve As String = MyTokens.Tokenize(tokenName, Nothing, False, True)
-                        If stringResolve IsNot Nothing AndAlso stringResolve.Length > 0 Then
+                        Dim tokenValue As String = MyTokens.Tokenize(tokenName, Nothing, False, True)
+                        If tokenValue IsNot Nothing AndAlso tokenValue.Length > 0 Then
                             ' Avoid replacing if search text not found
-                            reportPath = reportPath.Replace(tokenName, stringResolve)
+                            reportPath = reportPath.Replace(tokenName, tokenValue)
                         End If
                     Catch exc As Exception
                         ' module failed to load
@@ -1168,10 +1168,10 @@ Partial Class View
                             RSParamArray = AddParamToArray(sessionTokenName, True, RSParamArray)
                         ElseIf ssrsParm.ParmValue.Contains(StringTable.Text465()) And ssrsParm.ParmValue.Contains(StringTable.Text460()) And ssrsParm.ParmValue.Contains(StringTable.Text461()) Then
                             Try
-                                Dim stringResolve As String = MyTokens.Tokenize(ssrsParm.ParmValue, Nothing, False, True)
-                                If stringResolve IsNot Nothing AndAlso stringResolve.Length > 0 Then
+                                Dim tokenValue As String = MyTokens.Tokenize(ssrsParm.ParmValue, Nothing, False, True)
+                                If tokenValue IsNot Nothing AndAlso tokenValue.Length > 0 Then
                                     ' Avoid replacing if search text not found
-                                    Dim sessionTokenName As New ReportParameter(prm.Name, stringResolve)
+                                    Dim sessionTokenName As New ReportParameter(prm.Name, tokenValue)
                                     RSParamArray = AddParamToArray(sessionTokenName, True, RSParamArray)
                                 End If
                             Catch exc As Exception
@@ -1361,7 +1361,7 @@ Partial Class View
                         strItemType = StringTable.Text32()
                     End If
 
-                    Dim isTrue As Boolean = False
+                    Dim showItem As Boolean = False
 
                     ' If a regex is entered filter the lists
                     If _reportFilter <> StringTable.Text2() Then
@@ -1369,13 +1369,13 @@ Partial Class View
                         If Regex.Match(catalogItem.Name, _reportFilter).Success And _ReportFilterInclude Or
                             Not Regex.Match(catalogItem.Name, _reportFilter).Success And Not _ReportFilterInclude Then
 
-                            isTrue = True
+                            showItem = True
                         End If
                     Else
-                        isTrue = True
+                        showItem = True
                     End If
 
-                    If isTrue = True Then
+                    If showItem = True Then
 
                         Dim itemPermissionExists As Boolean = _RequirePermissions
                         Dim itemPermissionCurrentUser As Boolean = False
@@ -1391,12 +1391,12 @@ Partial Class View
                         Next
 
                         If itemPermissionExists = True AndAlso UserInfo.IsSuperUser = False AndAlso itemPermissionCurrentUser = False Then
-                            isTrue = False
+                            showItem = False
                         End If
 
                     End If
 
-                    If isTrue = True Then
+                    If showItem = True Then
 
                         Dim tableRow As TableRow = New TableRow
 
@@ -1445,7 +1445,7 @@ Partial Class View
         For Each catalogItem In reportItems
 
             ' Reset Process Code
-            Dim isTrue As Boolean = False
+            Dim showItem As Boolean = False
 
             ' Only allow Reports in this menu
             If catalogItem.Hidden = False And (catalogItem.Type = ReportingService2005.ItemTypeEnum.Report Or catalogItem.Type = ReportingService2005.ItemTypeEnum.LinkedReport) Then
@@ -1456,14 +1456,14 @@ Partial Class View
                     If Regex.Match(catalogItem.Name, _reportFilter).Success And _ReportFilterInclude Or
                         Not Regex.Match(catalogItem.Name, _reportFilter).Success And Not _ReportFilterInclude Then
 
-                        isTrue = True
+                        showItem = True
                     End If
                 Else
-                    isTrue = True
+                    showItem = True
                 End If
 
 
-                If isTrue = True Then
+                If showItem = True Then
 
                     Dim itemPermissionExists As Boolean = _RequirePermissions
                     Dim itemPermissionCurrentUser As Boolean = False
@@ -1480,11 +1480,11 @@ Partial Class View
                     Next
 
                     If itemPermissionExists = True AndAlso UserInfo.IsSuperUser = False AndAlso itemPermissionCurrentUser = False Then
-                        isTrue = False
+                        showItem = False
                     End If
                 End If
 
-                If isTrue = True Then
+                If showItem = True Then
                     passedReportItems.Add(catalogItem)
                 End If
             End If
@@ -1630,10 +1630,10 @@ Partial Class View
                     End If
                 ElseIf splitPart.Contains(StringTable.Text465()) And splitPart.Contains(StringTable.Text460()) And splitPart.Contains(StringTable.Text461()) Then
                     Try
-                        Dim stringResolve As String = MyTokens.Tokenize(splitPart, Nothing, False, True)
-                        If stringResolve IsNot Nothing AndAlso stringResolve.Length > 0 Then
+                        Dim tokenValue As String = MyTokens.Tokenize(splitPart, Nothing, False, True)
+                        If tokenValue IsNot Nothing AndAlso tokenValue.Length > 0 Then
                             ' Avoid replacing if search text not found
-                            InputText = Replace(InputText, splitPart, stringResolve)
+                            InputText = Replace(InputText, splitPart, tokenValue)
                         End If
                     Catch exc As Exception
                         ' module failed to load
